@@ -1,0 +1,84 @@
+Public Class ServeiRest
+    Implements IServeiRest
+
+
+    ''' <summary>
+    ''' Returns "OK" when the insert runs, text starting "ERROR" when building or running it fails,
+    ''' and an empty string when the database object cannot be created.
+    ''' </summary>
+    Public Function GuardarDatosCYLARELCenter(ByVal Identificador As String, ByVal TipoAparato As String, ByVal OMADatos As String, ByVal Referencia As String, ByVal Nombre As String) As String Implements IServeiRest.GuardarDatosCYLARELCenter
+        Dim Errores As String = ""
+        Dim Contador As Integer
+        ' Declared as Object, so Conectar, EjecutarComando and cerrar are bound at run time.
+        Dim BaseDatos As Object
+        Try
+
+            BaseDatos = EvsaZa.AgenteTrazador.Utilidades.UtilidadesTrazador.IniciarBaseDeDatos()
+
+            Try
+
+                ' A failed connection is only logged; the insert below is still attempted.
+                BaseDatos.Conectar()
+            Catch ex As Exception
+                EvsaZa.AgenteTrazador.Utilidades.LogAgenteTrazador.EscribirEventLog(ex.ToString, "ServeiRest.GuardarDatosCYLARELCenter. Abrir BDD")
+
+            Finally
+
+
+
+            End Try
+
+
+            Try
+
+                ' Doubling each quote keeps every value inside its SQL literal. IdJOB is the local
+                ' time as 17 digits: 4+2+2+2+2+2+3.
+                Dim sComando = "INSERT INTO indocenter (Identificador,tipoAparato,OMA, Referencia, Nombre, IdJOB) VALUES ('" & Replace(Identificador, "'", "''") & "','" & Replace(TipoAparato, "'", "''") & "','" & Replace(OMADatos, "'", "''") & "', '" & Replace(Referencia, "'", "''") & "', '" & Replace(Nombre, "'", "''") & "','" & Format(Now(), "yyyyMMddhhmmssfff") & "')"
+
+                Try
+
+                    Call BaseDatos.EjecutarComando(sComando)
+                    Errores = "OK"
+                Catch ex As Exception
+
+                    Errores = "ERROR"
+                    Errores = Errores.ToString & "Error en lectura nº: " & Contador.ToString
+                Finally
+
+                    ' Runs whether or not the insert succeeded.
+                    BaseDatos.cerrar()
+                End Try
+            Catch ex As Exception
+                Errores = "ERROR"
+                EvsaZa.AgenteTrazador.Utilidades.LogAgenteTrazador.EscribirEventLog(ex.ToString, "ServeiRest.GuardarDatosCYLARELCenter (1)")
+            Finally
+
+            End Try
+
+        Catch ex As Exception
+            EvsaZa.AgenteTrazador.Utilidades.LogAgenteTrazador.EscribirEventLog(ex.ToString, "ServeiRest.GuardarDatosCYLARELCenter (2)")
+
+        Finally
+
+
+        End Try
+
+        Return Errores
+
+    End Function
+
+    Public Function Test(ByVal s As String) As String Implements IServeiRest.Test
+        Return "Has entrat: " & s
+    End Function
+
+    Public Function GuardarListaDatosCYLARELCenter(ByVal oLista As String) As String Implements IServeiRest.GuardarListaDatosCYLARELCenter
+
+        ' Only Nothing is rejected; the text is not stored, so any other value, even an empty
+        ' string, returns "OK".
+        If oLista Is Nothing Then
+            Return "Lista vacía"
+        Else
+            Return "OK"
+        End If
+    End Function
+End Class
