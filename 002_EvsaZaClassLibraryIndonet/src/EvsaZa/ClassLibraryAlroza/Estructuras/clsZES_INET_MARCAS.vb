@@ -1,5 +1,5 @@
 Imports EvsaZa.ClassLibraryIndonet
-Namespace Global.EvsaZa.ClassLibraryAlroza.Estructuras
+Namespace Estructuras
     Public Class clsZES_INET_MARCAS
 
 

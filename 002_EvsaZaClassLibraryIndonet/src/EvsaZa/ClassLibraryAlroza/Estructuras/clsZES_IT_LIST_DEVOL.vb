@@ -1,7 +1,7 @@
 Imports EvsaZa.ClassLibraryIndonet
 Imports System.ComponentModel
 
-Namespace Global.EvsaZa.ClassLibraryAlroza.Estructuras
+Namespace Estructuras
     ''' <summary>
     ''' One row of a return request list. Only OFEDEV, SELECCION, ICONO_ESTADO, DESCRIPCION_ESTADO
     ''' and DESCRIPCION_MOTIVO raise change notifications. The rest are plain auto-properties.

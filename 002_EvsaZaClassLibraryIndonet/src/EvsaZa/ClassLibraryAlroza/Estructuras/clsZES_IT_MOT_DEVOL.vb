@@ -1,7 +1,7 @@
 Imports EvsaZa.ClassLibraryIndonet
 Imports System.ComponentModel
 
-Namespace Global.EvsaZa.ClassLibraryAlroza.Estructuras
+Namespace Estructuras
     ''' <summary>
     ''' One return reason on offer. Only SELECCION raises a change notification. Every other
     ''' property, including NecesitaObservaciones, just stores its value, so changes made after

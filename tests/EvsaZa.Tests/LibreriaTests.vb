@@ -1,0 +1,66 @@
+Imports System.Text
+Imports EvsaZa.ClassLibraryIndonet
+Imports EvsaZa.ClassLibraryIndonet.Estructuras
+
+Public Class LibreriaTests
+
+    <Fact>
+    Public Sub ValidacionOjo_DaElMensajeDeLiterales()
+        Dim ojo As New clsZES_OJO_INPUT()
+        ojo.ESFERA = "2.75"
+        ojo.EJE = "90"
+        Assert.Equal("", ojo.Item("ESFERA"))
+        Assert.Equal("", ojo.Item("EJE"))
+        ojo.ESFERA = "1.2.3"
+        Assert.Equal("no está bien formado", ojo.Item("ESFERA"))
+        ojo.ESFERA = "2.80"
+        Assert.Equal("no es múltiplo de 0.25", ojo.Item("ESFERA"))
+        ojo.EJE = "181"
+        Assert.Equal("el valor máximo es 180", ojo.Item("EJE"))
+    End Sub
+
+    <Fact>
+    Public Sub ValidacionEspesor_InferiorAlMinimo()
+        Dim esp As New clsZES_INET_ESPCLI()
+        esp.Espesores_INIT()
+        Assert.Equal("", esp("ESP_BORDE"))
+        esp.ESP_BORDE = "0.4"
+        Assert.Equal("espesor inferior al recomendado", esp("ESP_BORDE"))
+        esp.ESP_BORDE = "x"
+        Assert.Equal("no está bien formado", esp("ESP_BORDE"))
+    End Sub
+
+    <Fact>
+    Public Sub ValidacionCorreo()
+        Dim det As New clsZZDETAVCLI()
+        det.EMAIL = "ana.perez@optica.example"
+        Assert.Equal("", det("EMAIL"))
+        det.EMAIL = "ana@"
+        Assert.Equal("la dirección de correo no está bien formada", det("EMAIL"))
+    End Sub
+
+    <Fact>
+    Public Sub SesionRSA_CifraYDescifra()
+        Dim sesion As New clsSesionRSA()
+        Assert.True(sesion.IniciarSesion())
+        Dim cifrado = sesion.Cifrar(Encoding.ASCII.GetBytes("trazador 42"))
+        Assert.NotEqual(Encoding.ASCII.GetBytes("trazador 42"), cifrado)
+        Assert.Equal("trazador 42", sesion.DesCifrarToSTR(cifrado))
+
+        ' The exported key pair, imported in a new session, deciphers the same text.
+        Dim otra As New clsSesionRSA()
+        Assert.True(otra.IniciarSesion(sesion.GetPkey()))
+        Assert.Equal("trazador 42", otra.DesCifrarToSTR(cifrado))
+    End Sub
+
+    <Fact>
+    Public Sub Registro_EscribeYLee()
+        Dim reg As New clsRegistry()
+        reg.setkeypath("Software\EvsaZaPruebas\" & Guid.NewGuid().ToString("N"))
+        reg.setnombrekey("valor")
+        reg.anyadeKey()
+        reg.anyadeValor("abc123")
+        Assert.Equal("abc123", reg.getValor())
+    End Sub
+
+End Class
