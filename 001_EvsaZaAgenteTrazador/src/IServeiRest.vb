@@ -21,7 +21,7 @@ Public Interface IServeiRest
     ''' operation.
     ''' </summary>
     <OperationContract()> _
-    <WebInvoke(Method:="POST", RequestFormat:=WebMessageFormat.Xml, ResponseFormat:=WebMessageFormat.Xml, BodyStyle:=WebMessageBodyStyle.Wrapped, UriTemplate:="\Sub")> _
+    <WebInvoke(Method:="POST", RequestFormat:=WebMessageFormat.Xml, ResponseFormat:=WebMessageFormat.Xml, BodyStyle:=WebMessageBodyStyle.Wrapped, UriTemplate:="Sub")> _
     Function GuardarListaDatosCYLARELCenter(ByVal oLista As String) As String
 
     <AttributeUsage(AttributeTargets.Class Or AttributeTargets.Interface, Inherited:=False, AllowMultiple:=False)> _

@@ -33,7 +33,7 @@ Public Class ServeiRest
 
                 ' Doubling each quote keeps every value inside its SQL literal. IdJOB is the local
                 ' time as 17 digits: 4+2+2+2+2+2+3.
-                Dim sComando = "INSERT INTO indocenter (Identificador,tipoAparato,OMA, Referencia, Nombre, IdJOB) VALUES ('" & Replace(Identificador, "'", "''") & "','" & Replace(TipoAparato, "'", "''") & "','" & Replace(OMADatos, "'", "''") & "', '" & Replace(Referencia, "'", "''") & "', '" & Replace(Nombre, "'", "''") & "','" & Format(Now(), "yyyyMMddhhmmssfff") & "')"
+                Dim sComando = "INSERT INTO indocenter (Identificador,tipoAparato,OMA, Referencia, Nombre, IdJOB) VALUES ('" & Replace(Identificador, "'", "''") & "','" & Replace(TipoAparato, "'", "''") & "','" & Replace(OMADatos, "'", "''") & "', '" & Replace(Referencia, "'", "''") & "', '" & Replace(Nombre, "'", "''") & "','" & Format(Now(), "yyyyMMddHHmmssfff") & "')"
 
                 Try
 
@@ -73,12 +73,28 @@ Public Class ServeiRest
 
     Public Function GuardarListaDatosCYLARELCenter(ByVal oLista As String) As String Implements IServeiRest.GuardarListaDatosCYLARELCenter
 
-        ' Only Nothing is rejected; the text is not stored, so any other value, even an empty
-        ' string, returns "OK".
+        ' oLista lleva la lista de UnaLecturaCylarelCenter serializada con DataContractSerializer
+        ' (espacio de nombres http://schemas.datacontract.org/2004/07/EvsaZa.AgenteTrazador):
+        ' <ArrayOfIServeiRest.UnaLecturaCylarelCenter> con un <IServeiRest.UnaLecturaCylarelCenter>
+        ' por lectura, y en él <Fecha>, <ID> y <OMA> en este orden. El ID se guarda como IdJOB.
         If oLista Is Nothing Then
             Return "Lista vacía"
-        Else
-            Return "OK"
         End If
+        Try
+            Dim Lista = CType(New Runtime.Serialization.DataContractSerializer(GetType(List(Of IServeiRest.UnaLecturaCylarelCenter))).ReadObject(Xml.XmlReader.Create(New IO.StringReader(oLista))), List(Of IServeiRest.UnaLecturaCylarelCenter))
+            Dim BaseDatos = EvsaZa.AgenteTrazador.Utilidades.UtilidadesTrazador.IniciarBaseDeDatos()
+            BaseDatos.Conectar()
+            Try
+                For Each oLectura In Lista
+                    BaseDatos.EjecutarComandoConParametros("INSERT INTO INDOCENTER (IdJOB, OMA, fecha) VALUES (@p0, @p1, @p2)", oLectura.ID, oLectura.OMA, oLectura.Fecha)
+                Next
+            Finally
+                BaseDatos.cerrar()
+            End Try
+            Return "OK"
+        Catch ex As Exception
+            EvsaZa.AgenteTrazador.Utilidades.LogAgenteTrazador.EscribirEventLog(ex.ToString, "ServeiRest.GuardarListaDatosCYLARELCenter")
+            Return "ERROR"
+        End Try
     End Function
 End Class

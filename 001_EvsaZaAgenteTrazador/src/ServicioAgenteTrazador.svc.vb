@@ -141,11 +141,12 @@ Public Class ServicioAgenteTrazador
 
     Public Function GuardarLectura(ByVal oLectura As ClassLibraryIndonet.EntidadesIndonet.clsLecturasTrazador) As Boolean Implements IServicioAgenteTrazador.GuardarLectura
         Dim listLecturas As New Generic.List(Of clsLecturasTrazador)
+        Dim bGuardada As Boolean = False
         Try
             'Creamos un objeto base de datos
             Dim oBDD = UtilidadesTrazador.IniciarBaseDeDatos()
             Try
-                oBDD.Conectar()
+                bGuardada = UtilidadesTrazador.GrabacionDatos_TRAZADOR(oBDD, oLectura.TRAZADOR, New ArrayList From {oLectura})
                 Dim sMensaje = ""
                 'Devolvemos los datos
 
@@ -161,7 +162,7 @@ Public Class ServicioAgenteTrazador
             listLecturas.RemoveRange(0, listLecturas.Count)
         End Try
 
-        Return True
+        Return bGuardada
     End Function
 
     Public Function IniciarImportacionFichero(ByRef oLecturasTrazador As System.Collections.Generic.List(Of ClassLibraryIndonet.EntidadesIndonet.clsLecturasTrazador), ByRef sMensaje As String, ByVal bMostrarMensajes As Boolean, ByVal sFolder As String, ByVal sFichero As String, ByVal sOMA As String) As Boolean Implements IServicioAgenteTrazador.IniciarImportacionFichero
@@ -205,15 +206,13 @@ Public Class ServicioAgenteTrazador
 
             Catch ex As Exception
                 LogAgenteTrazador.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador.GuardarDatosCylarelCenter. Abrir BDD")
-            Finally
-                oBDD.cerrar()
             End Try
             Try
                 Dim ipos As Integer = 0
                 Dim omas As String
                 For Each omas In sChurroOMA
                     ipos = ipos + 1
-                    Dim sql = "INSERT INTO datacenter (Identificador,tipoAparato,OMA,fecha) VALUES ('" + Replace(sIdentificador, "'", "''") + "','" + Replace(sTipoAparato, "'", "''") + "','" + Replace(omas, "'", "''") + "', datetime('now'))"
+                    Dim sql = "INSERT INTO INDOCENTER (Identificador,tipoAparato,OMA,fecha) VALUES ('" + Replace(sIdentificador, "'", "''") + "','" + Replace(sTipoAparato, "'", "''") + "','" + Replace(omas, "'", "''") + "', datetime('now'))"
                     Try
                         oBDD.EjecutarComando(sql)
                     Catch ex As Exception
@@ -223,12 +222,14 @@ Public Class ServicioAgenteTrazador
 
             Catch ex As Exception
 
+            Finally
+                oBDD.cerrar()
             End Try
         Catch ex2 As Exception
             LogAgenteTrazador.EscribirEventLog(ex2.ToString, "ServicioAgenteTrazador.ObtenerLectura (2)")
         End Try
 
-        Return True
+        Return sResultado
     End Function
 
 

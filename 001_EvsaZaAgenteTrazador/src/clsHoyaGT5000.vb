@@ -7,7 +7,7 @@ Public Class clsHoyaGT5000
 
         DEF = """GT5000"";8888"""
 
-        MODELO = "GT5000"
+        MODELO = "HOYA GT-5000"
 
         ' Stored as literal text tokens, not actual CR/LF characters.
         FINAL_CAMPO = "<CR><LF>"

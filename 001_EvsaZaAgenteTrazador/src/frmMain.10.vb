@@ -639,6 +639,7 @@ Partial Public Class frmMain
       Try
 
           UtilidadesTrazador.CerrarHost(mncEstado.Text.Trim, My.Resources.Strings.agente_inactivo.ToUpper)
+          DetenerEscuchaOMATCPIP()
 
           ' The name must match the embedded resource's full manifest name. Otherwise no stream
           ' is returned, the Icon constructor throws, and the Catch below runs.

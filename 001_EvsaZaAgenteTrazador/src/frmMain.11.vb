@@ -26,6 +26,7 @@ Partial Public Class frmMain
                 NotifyIcon1.Icon = New System.Drawing.Icon(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("EvsaZa.AgenteTrazador.indonet9_disabled.ico"))
             End Try
 
+            If cbxActivarOMATCPIP.Checked Then IniciarEscuchaOMATCPIP()
             '--
             lblServicio.Text = Mid(lblServicio.Text.Trim, 1, lblServicio.Text.Trim.IndexOf(":") + 1) & " " & NombrePC
             lblIP.Text = " " & IP.Trim

@@ -124,7 +124,7 @@ Partial Public Class frmMain
                     oBBDD = New Clases.clsSQLiteTrazador()
 
                 Case Else
-                    Throw New Excepciones.ExcepcionBaseDatos(Enumeradores.TipoErrorBaseDatos.NO_IDENTIFICADA, "")
+                    Throw New Excepciones.ExcepcionBaseDatos([Enum].eTipoErrorBaseDatos.NO_IDENTIFICADA, "")
             End Select
 
 
@@ -391,6 +391,7 @@ Partial Public Class frmMain
                     Exit For
                 End If
             Next
+            dbDataReader.Close()
 
         Catch ex As Exception
             Utilidades.LogAgenteTrazador.EscribirEventLog(ex.ToString(), "clsSQLiteTrazador.MirarSiExisteCampo")
@@ -419,6 +420,7 @@ Partial Public Class frmMain
             If dbDataReader.HasRows = True Then
                 MirarSiExisteTabla = True
             End If
+            dbDataReader.Close()
 
         Catch ex As Exception
             Utilidades.LogAgenteTrazador.EscribirEventLog(ex.ToString(), "clsSQLiteTrazador.MirarSiExisteTabla")

@@ -64,7 +64,7 @@ Partial Public Class frmMain
     ''' SocketException is raised from the field initializer and construction stops.
     ''' </summary>
     Private EquipoPC As IPHostEntry = Dns.GetHostEntry(Dns.GetHostName)
-    Private NombrePC As String = EquipoPC.ToString
+    Private NombrePC As String = EquipoPC.HostName
     Private IP As String = CStr(obtenerIP())
 
     ''' <summary>
@@ -132,7 +132,7 @@ Partial Public Class frmMain
     ''' Timer de control para saber si la comunicación se ha acabado o no.
     ''' </summary>
     ''' <remarks></remarks>
-    Private tTimer As New System.Windows.Forms.Timer
+    Private WithEvents tTimer As New System.Windows.Forms.Timer
 
     Private _atenderPeticiones As Boolean = False
 

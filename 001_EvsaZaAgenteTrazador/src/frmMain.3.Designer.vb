@@ -415,10 +415,7 @@ Partial Class frmMain
         Me.tbpLecturas.Controls.Add(Me.btnEmpezarComunicacion)
         Me.tbpLecturas.Controls.Add(Me.lvwRegistros)
         Me.tbpLecturas.Controls.Add(Me.btnBorrar)
-        Me.ErroresCalibracion.SetError(Me.tbpLecturas, resources.GetString("tbpLecturas.Error"))
         Me.tbpLecturas.Font = Nothing
-        Me.ErroresCalibracion.SetIconAlignment(Me.tbpLecturas, CType(resources.GetObject("tbpLecturas.IconAlignment"), System.Windows.Forms.ErrorIconAlignment))
-        Me.ErroresCalibracion.SetIconPadding(Me.tbpLecturas, CType(resources.GetObject("tbpLecturas.IconPadding"), Integer))
         Me.tbpLecturas.Name = "tbpLecturas"
         Me.TipCodigoCliente.SetToolTip(Me.tbpLecturas, resources.GetString("tbpLecturas.ToolTip"))
         Me.tbpLecturas.UseVisualStyleBackColor = True
@@ -551,10 +548,7 @@ Partial Class frmMain
         Me.tbpConfiguracion.Controls.Add(Me.lblDatabits)
         Me.tbpConfiguracion.Controls.Add(Me.lblVelocidad)
         Me.tbpConfiguracion.Controls.Add(Me.lblPuertoSerie)
-        Me.ErroresCalibracion.SetError(Me.tbpConfiguracion, resources.GetString("tbpConfiguracion.Error"))
         Me.tbpConfiguracion.Font = Nothing
-        Me.ErroresCalibracion.SetIconAlignment(Me.tbpConfiguracion, CType(resources.GetObject("tbpConfiguracion.IconAlignment"), System.Windows.Forms.ErrorIconAlignment))
-        Me.ErroresCalibracion.SetIconPadding(Me.tbpConfiguracion, CType(resources.GetObject("tbpConfiguracion.IconPadding"), Integer))
         Me.tbpConfiguracion.Name = "tbpConfiguracion"
         Me.TipCodigoCliente.SetToolTip(Me.tbpConfiguracion, resources.GetString("tbpConfiguracion.ToolTip"))
         Me.tbpConfiguracion.UseVisualStyleBackColor = True
@@ -1242,10 +1236,7 @@ Partial Class frmMain
         Me.tbpCalibracion.Controls.Add(Me.grpAutenticacion)
         Me.tbpCalibracion.Controls.Add(Me.btnEnvioCalibracion)
         Me.tbpCalibracion.Controls.Add(Me.btnGuardarCalibracion)
-        Me.ErroresCalibracion.SetError(Me.tbpCalibracion, resources.GetString("tbpCalibracion.Error"))
         Me.tbpCalibracion.Font = Nothing
-        Me.ErroresCalibracion.SetIconAlignment(Me.tbpCalibracion, CType(resources.GetObject("tbpCalibracion.IconAlignment"), System.Windows.Forms.ErrorIconAlignment))
-        Me.ErroresCalibracion.SetIconPadding(Me.tbpCalibracion, CType(resources.GetObject("tbpCalibracion.IconPadding"), Integer))
         Me.tbpCalibracion.Name = "tbpCalibracion"
         Me.TipCodigoCliente.SetToolTip(Me.tbpCalibracion, resources.GetString("tbpCalibracion.ToolTip"))
         Me.tbpCalibracion.UseVisualStyleBackColor = True
@@ -1419,10 +1410,7 @@ Partial Class frmMain
         Me.tbpBBDD.BackgroundImage = Nothing
         Me.tbpBBDD.Controls.Add(Me.btnStartAgente)
         Me.tbpBBDD.Controls.Add(Me.lvwBBDD)
-        Me.ErroresCalibracion.SetError(Me.tbpBBDD, resources.GetString("tbpBBDD.Error"))
         Me.tbpBBDD.Font = Nothing
-        Me.ErroresCalibracion.SetIconAlignment(Me.tbpBBDD, CType(resources.GetObject("tbpBBDD.IconAlignment"), System.Windows.Forms.ErrorIconAlignment))
-        Me.ErroresCalibracion.SetIconPadding(Me.tbpBBDD, CType(resources.GetObject("tbpBBDD.IconPadding"), Integer))
         Me.tbpBBDD.Name = "tbpBBDD"
         Me.TipCodigoCliente.SetToolTip(Me.tbpBBDD, resources.GetString("tbpBBDD.ToolTip"))
         Me.tbpBBDD.UseVisualStyleBackColor = True
@@ -1475,10 +1463,7 @@ Partial Class frmMain
         Me.tbpGuardaFicheros.Controls.Add(Me.Label2)
         Me.tbpGuardaFicheros.Controls.Add(Me.Label1)
         Me.tbpGuardaFicheros.Controls.Add(Me.btnEsconder)
-        Me.ErroresCalibracion.SetError(Me.tbpGuardaFicheros, resources.GetString("tbpGuardaFicheros.Error"))
         Me.tbpGuardaFicheros.Font = Nothing
-        Me.ErroresCalibracion.SetIconAlignment(Me.tbpGuardaFicheros, CType(resources.GetObject("tbpGuardaFicheros.IconAlignment"), System.Windows.Forms.ErrorIconAlignment))
-        Me.ErroresCalibracion.SetIconPadding(Me.tbpGuardaFicheros, CType(resources.GetObject("tbpGuardaFicheros.IconPadding"), Integer))
         Me.tbpGuardaFicheros.Name = "tbpGuardaFicheros"
         Me.TipCodigoCliente.SetToolTip(Me.tbpGuardaFicheros, resources.GetString("tbpGuardaFicheros.ToolTip"))
         Me.tbpGuardaFicheros.UseVisualStyleBackColor = True
@@ -1637,10 +1622,7 @@ Partial Class frmMain
         Me.tbpOpcionesProtocolo.Controls.Add(Me.Label3)
         Me.tbpOpcionesProtocolo.Controls.Add(Me.cmbTerminacion)
         Me.tbpOpcionesProtocolo.Controls.Add(Me.cbxCRC)
-        Me.ErroresCalibracion.SetError(Me.tbpOpcionesProtocolo, resources.GetString("tbpOpcionesProtocolo.Error"))
         Me.tbpOpcionesProtocolo.Font = Nothing
-        Me.ErroresCalibracion.SetIconAlignment(Me.tbpOpcionesProtocolo, CType(resources.GetObject("tbpOpcionesProtocolo.IconAlignment"), System.Windows.Forms.ErrorIconAlignment))
-        Me.ErroresCalibracion.SetIconPadding(Me.tbpOpcionesProtocolo, CType(resources.GetObject("tbpOpcionesProtocolo.IconPadding"), Integer))
         Me.tbpOpcionesProtocolo.Name = "tbpOpcionesProtocolo"
         Me.tbpOpcionesProtocolo.Tag = "OPCIONES PROTOCOLO"
         Me.TipCodigoCliente.SetToolTip(Me.tbpOpcionesProtocolo, resources.GetString("tbpOpcionesProtocolo.ToolTip"))

@@ -29,7 +29,6 @@ Partial Public Class frmMain
 
     End Function
 
-    Private WithEvents tTimer As System.Windows.Forms.Timer
 
     Private Sub frmMain_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
 

@@ -991,6 +991,16 @@ Partial Public Class frmMain
             End Try
         End If
 
+        'INDOCENTER, en BD anteriores a esta tabla
+        Try
+            UtilidadesTrazador.BBDD.conectar()
+            UtilidadesTrazador.BBDD.Crear_tabla_INDOCENTER()
+        Catch ex As Exception
+            Utilidades.LogAgenteTrazador.EscribirEventLog(ex.ToString, "frmMain.Load, Crear tabla INDOCENTER")
+        Finally
+            UtilidadesTrazador.BBDD.cerrar()
+        End Try
+
         ' All column checks finish before any of these steps, so the steps see the full CONFIG
         ' schema. The order is screen, agent service, configuration, calibration. An exception in
         ' any step skips the ones after it and shows a critical message titled with the form

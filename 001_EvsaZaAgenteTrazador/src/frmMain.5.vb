@@ -266,9 +266,8 @@ Partial Public Class frmMain
             With lvwRegistros.Columns
                 .Add(My.Resources.Strings.hora, 70, HorizontalAlignment.Center)
                 ' The data column takes 99% of the width left after the 70 pixel time column. For
-                ' example, a 500 pixel list gives (500 - 70) * 99 / 100 = 425.7, which becomes
-                ' about 426.
-                .Add(My.Resources.Strings.datos, ((lvwRegistros.Width - lvwRegistros.Columns(0).Width) * 99) / 100, HorizontalAlignment.Left)
+                ' example, a 500 pixel list gives (500 - 70) * 99 \ 100 = 425.
+                .Add(My.Resources.Strings.datos, ((lvwRegistros.Width - lvwRegistros.Columns(0).Width) * 99) \ 100, HorizontalAlignment.Left)
             End With
 
             Agente_TRAZADOR = UtilidadesTrazador.IniciarAgenteTrazador(Trazador, ModoAgente)

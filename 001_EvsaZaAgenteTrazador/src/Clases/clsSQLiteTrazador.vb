@@ -102,6 +102,7 @@ Namespace Clases
                 Try
                     Crear_tabla_CONFIG()
                     Crear_tabla_LECTURAS()
+                    Crear_tabla_INDOCENTER()
 
                     Transaction.Commit()
                 Catch ex As Exception
@@ -194,6 +195,13 @@ Namespace Clases
                 LogAgenteTrazador.EscribirEventLog(ex.ToString(), "clsSQLiteTrazador.Crear_tabla_LECTURAS")
                 Throw ex
             End Try
+        End Sub
+
+        ''' <summary>
+        ''' Lecturas de CYLARELCenter. IdJOB y fecha toman la hora local si el INSERT no las da.
+        ''' </summary>
+        Public Sub Crear_tabla_INDOCENTER()
+            EjecutarComando("CREATE TABLE IF NOT EXISTS INDOCENTER (IdJOB TEXT DEFAULT (replace(strftime('%Y%m%d%H%M%f','now','localtime'),'.','')), Identificador TEXT, tipoAparato TEXT, OMA TEXT, Referencia TEXT, Nombre TEXT, fecha TEXT DEFAULT (datetime('now','localtime')))")
         End Sub
 
         ''' <summary>
@@ -368,7 +376,7 @@ Namespace Clases
         ''' <param name="Query">El comando a realizar</param>
         ''' <param name="Valores">Los valores de los parámetros, por orden</param>
         ''' <remarks></remarks>
-        Private Sub EjecutarComandoConParametros(ByVal Query As String, ByVal ParamArray Valores() As Object)
+        Public Sub EjecutarComandoConParametros(ByVal Query As String, ByVal ParamArray Valores() As Object)
             Try
                 If _oConexion.State = ConnectionState.Open Then
                     Dim cmd As SQLiteCommand = New SQLiteCommand(_oConexion)
@@ -415,6 +423,7 @@ Namespace Clases
                         EjecutarComando("DELETE FROM LECTURAS WHERE FECHA < '" + FechaStr + "'")
 
                         ' ## Purgamos la BD para que libere el espacio muerto
+                        oDr.Close()
                         PurgarBD(_oConexion)
 
                     Else
@@ -510,10 +519,6 @@ Namespace Clases
 
         End Function
 
-        ''' <summary>
-        ''' INDOCENTER is not created by CrearBD, so this works only on a database where that table
-        ''' already exists.
-        ''' </summary>
         Public Function RecuperarLecturasCYLARELCenter(ByRef oLista As List(Of clsLecturaCYLARELCenter), ByVal sTipoAparato As String, ByVal ID_JOB As String) As Boolean Implements IBaseDatosTrazadorIndonet.RecuperarLecturasCYLARELCenter
 
             If oLista Is Nothing Then
@@ -601,10 +606,10 @@ Namespace Clases
             Finally
                 ' The connection is closed here whatever its state before the call, so callers
                 ' that keep working on it must reconnect afterwards.
-                _oConexion.Close()
                 If drNumeroLecturas IsNot Nothing Then
                     drNumeroLecturas.Close()
                 End If
+                _oConexion.Close()
             End Try
 
             Return numero

@@ -1,0 +1,20 @@
+Imports EvsaZa.AgenteTrazador.Enum
+
+Namespace Excepciones
+
+    ''' <summary>
+    ''' Error de la configuración del agente (tabla CONFIG): el texto del error seguido del detalle.
+    ''' </summary>
+    Public Class ExcepcionConfiguracion
+        Inherits Exception
+
+        Public ReadOnly Tipo As eTipoErrorConfiguracion
+
+        Public Sub New(ByVal Tipo As eTipoErrorConfiguracion, ByVal Mensaje As String)
+            MyBase.New((My.Resources.Strings.error_configuracion.Trim & " " & Mensaje).Trim)
+            Me.Tipo = Tipo
+        End Sub
+
+    End Class
+
+End Namespace
