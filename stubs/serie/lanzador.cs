@@ -1,6 +1,6 @@
 // Stand-in for what Mono's SerialPort lacks against the framework on Windows: the DataReceived
-// event, raised when ReceivedBytesThreshold bytes wait, and that property (Mono throws
-// NotImplementedException). Runs the program given (an .exe) in its own application domain, with
+// event, raised when ReceivedBytesThreshold bytes wait, that property (Mono throws
+// NotImplementedException), and ReadExisting answering "" when nothing waits (Mono's blocks). Runs the program given (an .exe) in its own application domain, with
 // its own .exe.config, and watches the serial ports of its open forms.
 // Use: mono lanzador.exe Programa.exe [arguments of the program]
 using System;
@@ -41,6 +41,7 @@ public class Lanzador : MarshalByRefObject
         PropertyInfo umbral = typeof(SerialPort).GetProperty("ReceivedBytesThreshold");
         Desviar(umbral.GetGetMethod(), "LeerUmbral");
         Desviar(umbral.GetSetMethod(), "PonerUmbral");
+        Desviar(typeof(SerialPort).GetMethod("ReadExisting"), "LeerExistente");
         Thread hilo = new Thread(Vigilar);
         hilo.IsBackground = true;
         hilo.Start();
@@ -65,6 +66,13 @@ public class Lanzador : MarshalByRefObject
     static void PonerUmbral(SerialPort puerto, int valor)
     {
         lock (umbrales) umbrales[puerto] = valor;
+    }
+
+    static string LeerExistente(SerialPort puerto)
+    {
+        byte[] datos = new byte[puerto.BytesToRead];
+        int leidos = datos.Length == 0 ? 0 : puerto.BaseStream.Read(datos, 0, datos.Length);
+        return puerto.Encoding.GetString(datos, 0, leidos);
     }
 
     // One handler at a time, on this thread, as the framework does off the window's thread.
