@@ -1,5 +1,5 @@
 #!/bin/bash
-# Starts the agent with the stand-ins: a screen (Xvfb) when DISPLAY is unset, the serial pair
+# Starts the agent with the stand-ins: a screen (Xvfb, with a tray) when DISPLAY is unset, the serial pair
 # /tmp/ttyAgente (the agent's port) <-> /tmp/ttyTrazador (the tracer stand-in's end), the
 # calibration service stand-in when present, and the agent through the serial launcher.
 # Use: stubs/arrancar.sh [path/EvsaZaAgenteTrazador.exe]
@@ -14,6 +14,8 @@ if [ -z "$DISPLAY" ]; then
     Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
     export DISPLAY=:99
     for i in $(seq 50); do [ -e /tmp/.X11-unix/X99 ] && break; sleep 0.1; done
+    # The agent lives in the system tray: a tray for its icon.
+    command -v trayer >/dev/null && trayer --edge top --align right --widthtype request --height 24 &
 fi
 rm -f /tmp/ttyAgente /tmp/ttyTrazador
 socat pty,raw,echo=0,link=/tmp/ttyAgente pty,raw,echo=0,link=/tmp/ttyTrazador &
