@@ -546,7 +546,7 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Cerca una stringa localizzata simile a Orden de Calibración:.
+        '''  Cerca una stringa localizzata simile a Orden de Calibración: {0} .
         '''</summary>
         Friend Shared ReadOnly Property orden_calibracion_numero() As String
             Get
@@ -609,7 +609,7 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Cerca una stringa localizzata simile a  Petición de ID del trazador recibio y respondida.
+        '''  Cerca una stringa localizzata simile a  Petición de ID {0} del trazador recibio y respondida: {1}.
         '''</summary>
         Friend Shared ReadOnly Property peticion_ID_respondida() As String
             Get
@@ -618,7 +618,7 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Cerca una stringa localizzata simile a Petición recibida y respondida.
+        '''  Cerca una stringa localizzata simile a Petición recibida y respondida: {0}.
         '''</summary>
         Friend Shared ReadOnly Property peticion_respondida() As String
             Get
