@@ -10,6 +10,7 @@ trap 'kill $(jobs -p) 2>/dev/null || true' EXIT
 if [ -z "${DISPLAY:-}" ]; then
     Xvfb :98 -screen 0 1280x1024x24 >/dev/null 2>&1 &
     export DISPLAY=:98
+    for i in $(seq 50); do [ -e /tmp/.X11-unix/X98 ] && break; sleep 0.1; done
 fi
 rm -f /tmp/ttyAgente /tmp/ttyTrazador
 socat pty,raw,echo=0,link=/tmp/ttyAgente pty,raw,echo=0,link=/tmp/ttyTrazador &
