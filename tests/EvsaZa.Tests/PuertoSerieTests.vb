@@ -75,4 +75,14 @@ Public Class PuertoSerieTests
         Assert.Equal("X", AgenteFixture.Consulta("SELECT ABRIRPUERTO FROM CONFIG")(0)(0).ToString())
     End Sub
 
+    <Fact>
+    Public Sub ErrorDelPuerto_SeEscribeEnElLog()
+        ' Mono never raises ErrorReceived: it is raised here as the framework raises it.
+        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim argumentos = Activator.CreateInstance(GetType(IO.Ports.SerialErrorReceivedEventArgs), flags, Nothing, New Object() {IO.Ports.SerialError.Frame}, Nothing)
+        GetType(IO.Ports.SerialPort).GetMethod("OnErrorReceived", flags).Invoke(Agente.Formulario.PuertoSerie, New Object() {argumentos})
+        Dim log = File.ReadAllText(Path.Combine(EvsaZa.AgenteTrazador.Utilidades.UtilidadesTrazador.FolderAgenteTrazador(), "AgenteTrazador.log"))
+        Assert.Contains(EvsaZa.AgenteTrazador.My.Resources.Strings.error_recibido_puerto_trama, log)
+    End Sub
+
 End Class
