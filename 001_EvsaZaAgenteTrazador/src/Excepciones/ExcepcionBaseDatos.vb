@@ -8,11 +8,8 @@ Namespace Excepciones
     Public Class ExcepcionBaseDatos
         Inherits Exception
 
-        Public ReadOnly Tipo As eTipoErrorBaseDatos
-
         Public Sub New(ByVal Tipo As eTipoErrorBaseDatos, ByVal Mensaje As String)
             MyBase.New((TextoError(Tipo) & " " & Mensaje).Trim)
-            Me.Tipo = Tipo
         End Sub
 
         Private Shared Function TextoError(ByVal Tipo As eTipoErrorBaseDatos) As String

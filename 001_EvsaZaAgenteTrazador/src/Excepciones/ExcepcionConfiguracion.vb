@@ -8,11 +8,8 @@ Namespace Excepciones
     Public Class ExcepcionConfiguracion
         Inherits Exception
 
-        Public ReadOnly Tipo As eTipoErrorConfiguracion
-
         Public Sub New(ByVal Tipo As eTipoErrorConfiguracion, ByVal Mensaje As String)
             MyBase.New((My.Resources.Strings.error_configuracion.Trim & " " & Mensaje).Trim)
-            Me.Tipo = Tipo
         End Sub
 
     End Class

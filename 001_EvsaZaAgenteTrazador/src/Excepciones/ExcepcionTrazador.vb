@@ -8,11 +8,8 @@ Namespace Excepciones
     Friend Class ExcepcionTrazador
         Inherits Exception
 
-        Public ReadOnly Tipo As eTipoErrorTrazador
-
         Public Sub New(ByVal Tipo As eTipoErrorTrazador)
             MyBase.New(TextoError(Tipo))
-            Me.Tipo = Tipo
         End Sub
 
         Private Shared Function TextoError(ByVal Tipo As eTipoErrorTrazador) As String

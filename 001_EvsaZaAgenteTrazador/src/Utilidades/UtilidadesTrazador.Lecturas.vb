@@ -189,7 +189,7 @@ Namespace Utilidades
                         .ID_JOB = Ahora.ToString("yyyyMMddHHmmssfff")
                         .FECHA = Ahora.ToString("yyyyMMddHHmmss")
                         .TRAZADOR = Modelo
-                        .SN = SerialNumTZ
+                        If String.IsNullOrEmpty(.SN) Then .SN = SerialNumTZ
                         Dim Valores() As Object = {.ID_JOB, .JOB, .FECHA, .TRAZADOR, .LENTE, .TIPO_PUNTOS, .PUENTE, .ALTURA_BOX, .ANCHURA_BOX, .NUMERO_PUNTOS, .LONGITUD,
                                                    .PUNTOS_ORIGINALES, .PUNTOS_CALCULADOS, .PUNTOS_HEX, .CIRCUNFERENCIA, Modelo, .SN, .BASEGAFA}
                         Dim Insercion As New SQLiteCommand("INSERT INTO LECTURAS (ID_JOB, JOB, FECHA, TRAZADOR, LENTE, TIPOPUNTOS, PUENTE, ALTURABOX, ANCHURABOX, NUMPUNTOS, LONGITUD, " &
@@ -308,7 +308,7 @@ Namespace Utilidades
                 Dim LecturasFichero As New ArrayList
                 If Agente.getDatos_TRAZADOR("<START>" & Cuerpo & Agente.PROTOCOLO.CHECKSUM_ETIQUETA & "=" & Crc & Agente.FINAL_CAMPO & "<STOP>", New ArrayList, LecturasFichero) = "<NAK>" Then
                     Mensaje = Fichero & ": " & Agente.PROTOCOLO.DESCRICION
-                ElseIf Not LecturaTrazador_OK(LecturasFichero) OrElse Not Agente.saveDatos_TRAZADOR(BBDD, LecturasFichero) Then
+                ElseIf Not LecturaTrazador_OK(LecturasFichero) OrElse Not Agente.saveDatos_TRAZADOR(IniciarBaseDeDatos(), LecturasFichero) Then
                     Mensaje = Fichero & ": no trae una lectura completa que grabar."
                 Else
                     For Each Lectura As clsLecturasTrazador In LecturasFichero
