@@ -1,11 +1,11 @@
 #!/usr/bin/env bash
 # Builds every part and runs the tests under Mono, with the stand-ins of stubs/: a screen, the
-# tracer's serial line, the calibration service, and a fresh folder for the agent's data.
+# tracer's serial line, the calibration service, the update server, and a fresh folder for the agent's data.
 set -euo pipefail
 cd "$(dirname "$0")"
 raiz=$(pwd)
 dotnet build EvsaZa.sln -nologo -v q
-[ -f stubs/bin/lanzador.exe ] || bash stubs/build.sh
+bash stubs/build.sh
 trap 'kill $(jobs -p) 2>/dev/null || true' EXIT
 if [ -z "${DISPLAY:-}" ]; then
     Xvfb :98 -screen 0 1280x1024x24 >/dev/null 2>&1 &
@@ -16,6 +16,7 @@ rm -f /tmp/ttyAgente /tmp/ttyTrazador
 socat pty,raw,echo=0,link=/tmp/ttyAgente pty,raw,echo=0,link=/tmp/ttyTrazador &
 export XDG_CONFIG_HOME=$(mktemp -d) CALIBRACION_PEDIDOS=$(mktemp -u).json
 python3 stubs/calibracion/servicio.py >/dev/null 2>&1 &
+python3 stubs/actualizacion/servidor.py >/dev/null 2>&1 &
 sleep 1
 # The tests run in the runner's own domain, whose configuration is the program's App.config: under
 # Mono, the web service client re-reads the configuration of the entry assembly.

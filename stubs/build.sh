@@ -1,5 +1,5 @@
 #!/bin/bash
-# Builds the stand-ins' native libraries and the serial launcher into stubs/bin/ (needs gcc and mcs).
+# Builds the stand-ins' native libraries, the serial launcher and the placeholder installer into stubs/bin/ (needs gcc and mcs).
 set -e
 cd "$(dirname "$0")"
 mkdir -p bin
@@ -7,3 +7,4 @@ gcc -shared -fPIC -O2 -o bin/libkernel32.so kernel32/kernel32.c
 gcc -shared -fPIC -O2 -o bin/liblineas_modem.so serie/lineas_modem.c -ldl
 gcc -shared -fPIC -O2 -o bin/libdesvio.so serie/desvio.c
 mcs -nologo -r:System.Windows.Forms.dll -out:bin/lanzador.exe serie/lanzador.cs
+mcs -nologo -out:bin/instalador.exe actualizacion/instalador.cs

@@ -629,10 +629,10 @@ Partial Public Class frmMain
 
   Private Sub Salir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mncSalir.Click, mnuSalir.Click
       ' Set before Close so the chosen exit mode is in place while the form closes. End then
-      ' stops the process outright.
+      ' stops the process outright, unless the exit was not confirmed (eNOSalir again).
       SalidaAplicacion = eSalidaAplicacion.eConfirmacion
       Me.Close()
-      End
+      If SalidaAplicacion <> eSalidaAplicacion.eNOSalir Then End
   End Sub
 
   Private Sub DetenerServicio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mncDetenerServicio.Click

@@ -245,7 +245,7 @@ Partial Public Class frmMain
             ' CurrentCulture also changes, so later CLng parsing and number and date
             ' formatting follow the chosen language.
             Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(Idioma)
-            My.Resources.Resources.Culture = New Globalization.CultureInfo(Idioma)
+            My.Resources.Strings.Culture = New Globalization.CultureInfo(Idioma)
 
             'Cabeceras lestura
             Me.lvwRegistros.Columns.Item(0).Text = My.Resources.Strings.hora

@@ -181,7 +181,7 @@ Partial Public Class frmMain
             ' rethrows after the port has already been reopened.
             System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(IdiomaDefecto)
             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(IdiomaDefecto)
-            My.Resources.Resources.Culture = New System.Globalization.CultureInfo(IdiomaDefecto)
+            My.Resources.Strings.Culture = New System.Globalization.CultureInfo(IdiomaDefecto)
 
             'CARGAMOS LOS DATOS EN PANTALLA
             lblServicio.Text &= " " & NombrePC
@@ -402,7 +402,7 @@ Partial Public Class frmMain
 
     Private Sub btnCerrarYBorrar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCerrarYBorrar.Click
         Try
-            CerrarAgente_Y_BorrarBBDD()
+            If MsgBox(My.Resources.Strings.confirmacion_salida_y_borradura, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Me.Text.Trim) = MsgBoxResult.Yes Then CerrarAgente_Y_BorrarBBDD()
         Catch ex As Exception
             MsgBox(ex.Message.Trim, MsgBoxStyle.Critical, Me.Text.Trim)
         End Try

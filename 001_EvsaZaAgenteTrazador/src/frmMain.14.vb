@@ -75,7 +75,8 @@ Partial Public Class frmMain
             LogAgenteTrazador.EscribirEventLog(ex.ToString, "frmMain.LeerDatosGuardarFichero, Leer datos BDD")
             MsgBox(ex.Message)
         Finally
-            ' Closes the connection whether or not the reads succeeded.
+            ' Closes the reader and the connection whether or not the reads succeeded.
+            If datareader IsNot Nothing Then datareader.Close()
             UtilidadesTrazador.BBDD.Cerrar()
         End Try
 

@@ -260,7 +260,7 @@ Partial Public Class frmMain
             Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(IdiomaDefecto)
 
             Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(IdiomaDefecto)
-            My.Resources.Resources.Culture = New CultureInfo(IdiomaDefecto)
+            My.Resources.Strings.Culture = New CultureInfo(IdiomaDefecto)
             RefrescoDesplegableIdiomas(IdiomaDefecto)
 
             With lvwRegistros.Columns

@@ -4,11 +4,25 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Se ha publicado una versión nueva del agente: el agente se cierra sin pedir confirmación.
+    ''' Se ha publicado y descargado una versión nueva del agente: arranca su instalador y el agente
+    ''' se cierra sin pedir confirmación.
     ''' </summary>
     Private Sub Cerrar()
+        Version.Instalar(False, _FicheroNuevaVersion)
         SalidaAplicacion = eSalidaAplicacion.eNOConfirmacion
         Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' La primera vez que se muestra la ventana, al arrancar, busca sin avisar si hay una versión
+    ''' nueva publicada (el nombre de su instalador queda en _FicheroNuevaVersion); si la hay,
+    ''' ActualizarVersion pregunta si se descarga.
+    ''' </summary>
+    Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+        If bPrimeraVez Then
+            bPrimeraVez = False
+            If Version.ComprovarCambioVersion(_FicheroNuevaVersion) = 1 Then Version.ActualizarVersion(True)
+        End If
     End Sub
 
     ''' <summary>

@@ -1,6 +1,8 @@
 // Stand-in for what Mono's SerialPort lacks against the framework on Windows: the DataReceived
 // event, raised when ReceivedBytesThreshold bytes wait, that property (Mono throws
-// NotImplementedException), and ReadExisting answering "" when nothing waits (Mono's blocks). Runs the program given (an .exe) in its own application domain, with
+// NotImplementedException), and ReadExisting answering "" when nothing waits (Mono's blocks); and for
+// Mono's Microsoft.VisualBasic, the download dialog of Network.DownloadFile (showUI), whose constructor
+// reads its label before building its controls. Runs the program given (an .exe) in its own application domain, with
 // its own .exe.config, and watches the serial ports of its open forms.
 // Use: mono lanzador.exe Programa.exe [arguments of the program]
 using System;
@@ -42,6 +44,7 @@ public class Lanzador : MarshalByRefObject
         Desviar(umbral.GetGetMethod(), "LeerUmbral");
         Desviar(umbral.GetSetMethod(), "PonerUmbral");
         Desviar(typeof(SerialPort).GetMethod("ReadExisting"), "LeerExistente");
+        Desviar(Dialogo.GetProperty("lblStatus", BindingFlags.NonPublic | BindingFlags.Instance).GetGetMethod(true), "LeerEtiqueta");
         Thread hilo = new Thread(Vigilar);
         hilo.IsBackground = true;
         hilo.Start();
@@ -73,6 +76,17 @@ public class Lanzador : MarshalByRefObject
         byte[] datos = new byte[puerto.BytesToRead];
         int leidos = datos.Length == 0 ? 0 : puerto.BaseStream.Read(datos, 0, datos.Length);
         return puerto.Encoding.GetString(datos, 0, leidos);
+    }
+
+    static readonly Type Dialogo = Type.GetType("Microsoft.VisualBasic.Devices.MyProgressDialog, Microsoft.VisualBasic, Version=10.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a");
+
+    // The dialog's label, its controls built first (InitializeComponent) when they are not yet.
+    static Label LeerEtiqueta(Form dialogo)
+    {
+        FieldInfo etiqueta = Dialogo.GetField("_lblStatus", BindingFlags.NonPublic | BindingFlags.Instance);
+        if (etiqueta.GetValue(dialogo) == null)
+            Dialogo.GetMethod("InitializeComponent", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(dialogo, null);
+        return (Label)etiqueta.GetValue(dialogo);
     }
 
     // One handler at a time, on this thread, as the framework does off the window's thread.

@@ -16,6 +16,11 @@ Public Class AgenteFixture
     Public Shared ReadOnly Raiz As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(AgenteFixture).Assembly.Location), "..", "..", "..", "..", ".."))
     Public Formulario As frmMain
     Public ReadOnly Dialogos As New List(Of String)
+    ''' <summary>How each other window is answered once noted: by default OK, and closed.</summary>
+    Public Responder As Action(Of Form) = Sub(ventana)
+                                              ventana.DialogResult = DialogResult.OK
+                                              ventana.Close()
+                                          End Sub
     Private ReadOnly Hilo As Thread
 
     Public Sub New()
@@ -39,15 +44,15 @@ Public Class AgenteFixture
 
     Private Sub CerrarDialogos(ByVal sender As Object, ByVal e As EventArgs)
         For Each ventana As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If ventana IsNot Formulario AndAlso ventana.Visible Then
+            ' A download's progress window (Network.DownloadFile) closes itself once the file is there.
+            If ventana IsNot Formulario AndAlso ventana.Visible AndAlso ventana.GetType().Name <> "MyProgressDialog" Then
                 Dim texto = ventana.Text & "|" & String.Join("|", ventana.Controls.Cast(Of Control).Select(Function(c) c.Text)) &
                     "|" & String.Join("|", ventana.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).
                                        Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(ventana))))
                 SyncLock Dialogos
                     Dialogos.Add(texto)
                 End SyncLock
-                ventana.DialogResult = DialogResult.OK
-                ventana.Close()
+                Responder(ventana)
             End If
         Next
     End Sub
