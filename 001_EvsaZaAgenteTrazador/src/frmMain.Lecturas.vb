@@ -29,7 +29,7 @@ Partial Public Class frmMain
     ''' <param name="FinalCampo">Final de campo del trazador, en etiquetas (&lt;CR&gt;&lt;LF&gt;...)</param>
     ''' <param name="Buffer">Recibe el texto escrito</param>
     Private Sub CreaFicheroTextoConUltimaCadena(ByVal Fichero As String, ByVal Texto As String, ByVal FinalCampo As String, ByRef Buffer As String)
-        Buffer = Texto.Replace(FormatoASCII(FinalCampo, "OMAStd", ""), vbCrLf)
+        Buffer = Texto.Replace(FormatoASCII(FinalCampo, "OMAStd", ""), vbCrLf).Replace(vbCrLf & vbLf, vbCrLf)
         File.WriteAllText(Fichero, Buffer)
     End Sub
 
