@@ -57,6 +57,17 @@ Public Class AgenteFixture
         Next
     End Sub
 
+    ''' <summary>Runs accion answering every other window with respuesta, then as before.</summary>
+    Public Sub Con(ByVal respuesta As Action(Of Form), ByVal accion As Action)
+        Dim anterior = Responder
+        Responder = respuesta
+        Try
+            accion()
+        Finally
+            Responder = anterior
+        End Try
+    End Sub
+
     ''' <summary>Runs on the window's thread, as the program's own handlers do.</summary>
     Public Sub EnVentana(ByVal accion As Action)
         Formulario.Invoke(accion)

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.IO.Ports
 Imports System.ServiceModel
 Imports EvsaZa.AgenteTrazador.Utilidades
 
@@ -36,35 +35,6 @@ Public Class ArranqueTests
 
         Assert.EndsWith("8096", Agente.Formulario.lblPuerto.Text)
         Assert.True(ClienteWCF(Agente).Conexion())
-    End Sub
-
-    <Fact>
-    Public Sub Configuracion_GuardadaSeLeeConSetConfiguracion()
-        Dim desde = Agente.NumDialogos()
-        Agente.EnVentana(Sub()
-                             Agente.Formulario.cmbVelocidad.SelectedItem = "19200"
-                             Agente.Formulario.updDiasBorrar.Value = 15
-                         End Sub)
-        Agente.Llamar("btnGuardarConfiguracion_Click", Nothing, EventArgs.Empty)
-        Agente.EsperaDialogo(desde, EvsaZa.AgenteTrazador.My.Resources.Strings.configuracion_guardada_correctamente.Split("{"c)(0))
-
-        Dim idioma = "", puerto = "", trazador = "", descripcion = "", activar = "", protocolo = "", dias = "", usuario = "", password = "", cliente = "", telefono = "",
-            difPerimetro = "", ruta = "", activarImp = "", periodo = "", fichero = "", difRadio = "", difEspejo = "", dtr = "", rts = "", abrir = "", circ3d = ""
-        Dim velocidad, bits As Integer
-        Dim paridad As Parity
-        Dim stopBits As StopBits
-        UtilidadesTrazador.SetConfiguracion(UtilidadesTrazador.BBDD, idioma, puerto, trazador, descripcion, activar, protocolo, velocidad, paridad, bits, stopBits, dias,
-                                            usuario, password, cliente, telefono, difPerimetro, ruta, activarImp, periodo, fichero, difRadio, difEspejo, dtr, rts, abrir, circ3d)
-        Assert.Equal(19200, velocidad)
-        Assert.Equal("15", dias)
-        Assert.Equal("/tmp/ttyAgente", puerto)
-        Assert.Equal(StopBits.One, stopBits)
-        Assert.Equal("X", abrir)
-
-        Agente.EnVentana(Sub()
-                             Agente.Formulario.cmbVelocidad.SelectedItem = "9600"
-                         End Sub)
-        Agente.Llamar("btnGuardarConfiguracion_Click", Nothing, EventArgs.Empty)
     End Sub
 
 End Class

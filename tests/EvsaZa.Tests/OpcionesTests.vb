@@ -40,21 +40,19 @@ Public Class OpcionesTests
     End Sub
 
     <Fact>
-    Public Sub Opciones_SeExportanYSeImportanEnINI()
+    Public Sub Opciones_SusBotonesLasExportanYLasImportanEnINI()
         VerOpciones()
         Dim fichero = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".ini")
-        Agente.EnVentana(Sub()
-                             Agente.Formulario.tbDEFI.Text = "D1"
-                             Call New IniFile(fichero).GuardarConfig(Agente.Formulario.tbpOpcionesProtocolo)
-                         End Sub)
+        Agente.EnVentana(Sub() Agente.Formulario.tbDEFI.Text = "D1")
+        Agente.Con(VentanaTests.Elegir(fichero), Sub() Agente.Llamar("btnExportarIni_Click", Nothing, EventArgs.Empty))
         Dim texto = File.ReadAllText(fichero)
         Assert.Contains("[OPCIONES PROTOCOLO]", texto)
         Assert.Matches("(?m)^DEF=D1\s*$", texto)
 
         File.WriteAllText(fichero, texto.Replace("DEF=D1", "DEF=D2"))
-        Agente.EnVentana(Sub() Call New IniFile(fichero).CargarConfig(Agente.Formulario.tbpOpcionesProtocolo, New DataSet()))
+        Agente.Con(VentanaTests.Elegir(fichero), Sub() Agente.Llamar("btnImportarIni_Click", Nothing, EventArgs.Empty))
         Assert.Equal("D2", Agente.Formulario.tbDEFI.Text)
-        Assert.Equal("D2", frmMain.protocolo_defi)
+        Assert.Equal("D2", Agente.Campo("Agente_TRAZADOR").DEF)
         File.Delete(fichero)
     End Sub
 

@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
+Imports System.Runtime.Serialization
 Imports System.ServiceModel
 Imports EvsaZa.AgenteTrazador
 Imports EvsaZa.ClassLibraryIndonet.EntidadesIndonet
@@ -40,6 +41,31 @@ Public Class ServiciosTests
         Dim leida = Servicio().GetListDatosCylarelCenter("VIDEO").Single(Function(l) l.Referencia = "REF1")
         Assert.Equal("Ana", leida.Nombre)
         Assert.Equal(Date.Today, leida.Fecha.Date)
+    End Sub
+
+    <Fact>
+    Public Sub REST_ListaDeDosLecturasQueElWCFDevuelvePorSuID()
+        Dim lista As New List(Of IServeiRest.UnaLecturaCylarelCenter) From {
+            New IServeiRest.UnaLecturaCylarelCenter With {.ID = "L0001", .OMA = "HBOX=50.00;50.00", .Fecha = "2026-12-15 10:00:00"},
+            New IServeiRest.UnaLecturaCylarelCenter With {.ID = "L0002", .OMA = "VBOX=40.00;40.00", .Fecha = "2026-12-15 10:05:00"}}
+        Dim contenido As New Text.StringBuilder()
+        Using escritor = Xml.XmlWriter.Create(contenido)
+            Call New DataContractSerializer(lista.GetType()).WriteObject(escritor, lista)
+        End Using
+        Using web As New WebClient()
+            web.Headers(HttpRequestHeader.ContentType) = "application/xml"
+            Assert.Contains("OK", web.UploadString("http://127.0.0.1:8097/Sub", <GuardarListaDatosCYLARELCenter xmlns="http://tempuri.org/"><oLista><%= contenido.ToString() %></oLista></GuardarListaDatosCYLARELCenter>.ToString()))
+        End Using
+        Assert.Equal("HBOX=50.00;50.00", Servicio().ObtenerLecturaCylarelCenter("L0001").Single().OMA)
+        Assert.Equal("VBOX=40.00;40.00", Servicio().ObtenerLecturaCylarelCenter("L0002").Single().OMA)
+    End Sub
+
+    <Fact>
+    Public Sub WCF_DosTextosOMAQueLaListaDeSuAparatoDevuelve()
+        Assert.Equal("", Servicio().GuardarDatosCylarelCenter("CC3", "LECTOR", New List(Of String) From {"HBOX=50.00;50.00", "VBOX=40.00;40.00"}))
+        ' The list gives a reading a job (the texts of one call may share it); each job gives its texts.
+        Dim textos = Servicio().GetListDatosCylarelCenter("LECTOR").SelectMany(Function(l) Servicio().ObtenerLecturaCylarelCenter(l.ID_JOB)).Select(Function(l) l.OMA)
+        Assert.Equal({"HBOX=50.00;50.00", "VBOX=40.00;40.00"}, textos.OrderBy(Function(t) t))
     End Sub
 
     <Fact>

@@ -23,17 +23,6 @@ Public Class VentanaTests
         Me.Agente = agente
     End Sub
 
-    ''' <summary>Runs accion answering every other window with respuesta, then as before.</summary>
-    Private Sub Con(ByVal respuesta As Action(Of Form), ByVal accion As Action)
-        Dim anterior = Agente.Responder
-        Agente.Responder = respuesta
-        Try
-            accion()
-        Finally
-            Agente.Responder = anterior
-        End Try
-    End Sub
-
     Private Shared Function Boton(ByVal resultado As DialogResult) As Action(Of Form)
         Return Sub(ventana)
                    ventana.DialogResult = resultado
@@ -42,10 +31,10 @@ Public Class VentanaTests
     End Function
 
     ''' <summary>
-    ''' Chooses a folder (in its tree) or a file (its name) in the folder or open dialog and accepts
+    ''' Chooses a folder (in its tree) or a file (its name) in the folder, open or save dialog and accepts
     ''' it; a dialog not so made is cancelled.
     ''' </summary>
-    Private Shared Function Elegir(ByVal ruta As String) As Action(Of Form)
+    Friend Shared Function Elegir(ByVal ruta As String) As Action(Of Form)
         Return Sub(ventana)
                    Try
                        Dim controles = Todos(ventana)
@@ -55,7 +44,7 @@ Public Class VentanaTests
                        Else
                            controles.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = ruta
                        End If
-                       controles.OfType(Of Button).First(Function(b) b.Text = "OK" OrElse b.Text = "Open").PerformClick()
+                       controles.OfType(Of Button).First(Function(b) b.Text = "OK" OrElse b.Text = "Open" OrElse b.Text = "Save").PerformClick()
                    Catch
                        ventana.DialogResult = DialogResult.Cancel
                        ventana.Close()
@@ -172,11 +161,11 @@ Public Class VentanaTests
     Public Sub Configuracion_ElTrazadorOfreceSusParametrosYLoGuardadoSeVeAlReiniciar()
         ' Choosing a tracer offers its port settings; Yes takes and saves them.
         Dim desde = Agente.NumDialogos()
-        Con(Boton(DialogResult.Yes), Sub() ElegirTrazador("TESS"))
+        Agente.Con(Boton(DialogResult.Yes), Sub() ElegirTrazador("TESS"))
         Assert.Contains("19200", Agente.EsperaDialogo(desde, Textos.parametros_trazador_escojido))
         Assert.Equal(New Object() {"TESS", 19200L}, AgenteFixture.Consulta("SELECT TRAZADOR, VELOCIDAD FROM CONFIG")(0))
         Assert.DoesNotContain(Agente.Formulario.tbpOpcionesProtocolo, Tabs())
-        Con(Boton(DialogResult.Yes), Sub() ElegirTrazador("OMA GENERICO"))
+        Agente.Con(Boton(DialogResult.Yes), Sub() ElegirTrazador("OMA GENERICO"))
         Assert.Equal(New Object() {"OMA GENERICO", 9600L}, AgenteFixture.Consulta("SELECT TRAZADOR, VELOCIDAD FROM CONFIG")(0))
         Assert.Contains(Agente.Formulario.tbpOpcionesProtocolo, Tabs())
 
@@ -220,10 +209,10 @@ Public Class VentanaTests
         File.WriteAllText(Path.Combine(carpeta, "I0003.oma"), "JOB=""I0003""" & vbCrLf & "TRCFMT=1;400;E;R;F" & vbCrLf & "R=2500;2500" & vbCrLf)
 
         ' Button1 chooses the folder; btnImportar imports a file of it, chosen in its dialog.
-        Con(Elegir(carpeta), Sub() Agente.Llamar("Button1_Click", Nothing, EventArgs.Empty))
+        Agente.Con(Elegir(carpeta), Sub() Agente.Llamar("Button1_Click", Nothing, EventArgs.Empty))
         Assert.Equal(carpeta, Agente.Formulario.txtRutaImportacion.Text)
         Dim desde = Agente.NumDialogos()
-        Con(Elegir(Path.Combine(carpeta, "I0001.oma")), Sub() Agente.Llamar("btnImportar_Click", Nothing, EventArgs.Empty))
+        Agente.Con(Elegir(Path.Combine(carpeta, "I0001.oma")), Sub() Agente.Llamar("btnImportar_Click", Nothing, EventArgs.Empty))
         Agente.EsperaDialogo(desde, "LECTURA GUARDADA")
         Assert.Equal(2, AgenteFixture.Consulta("SELECT ID FROM LECTURAS WHERE JOB = 'I0001'").Count)
         Dim trabajos = AgenteFixture.Consulta("SELECT COUNT(DISTINCT ID_JOB) FROM LECTURAS")(0)(0)
@@ -289,7 +278,7 @@ Public Class VentanaTests
         Directory.CreateDirectory(carpeta)
         Teclear("claveacceso")
         Assert.Contains(Agente.Formulario.tbpGuardaFicheros, Tabs())
-        Con(Elegir(carpeta), Sub() Agente.Llamar("btnBuscarRuta_Click", Nothing, EventArgs.Empty))
+        Agente.Con(Elegir(carpeta), Sub() Agente.Llamar("btnBuscarRuta_Click", Nothing, EventArgs.Empty))
         Assert.Equal(carpeta, Agente.Formulario.txtRutaGuardarFicheros.Text)
         Agente.EnVentana(Sub()
                              Agente.Formulario.cbxGuardarFicheros.Checked = True
@@ -315,7 +304,8 @@ Public Class VentanaTests
             ' A reading received writes its text there.
             PuertoSerieTests.UsarTrazador(Agente, "TOPCON FR-50")
             EnviarLectura("topcon_fr50.txt")
-            Assert.Contains("JOB=""T0001""", File.ReadAllText(Path.Combine(carpeta, "ultima.txt")))
+            ' One record a line: each ends with a single CR LF.
+            Assert.Contains("JOB=""T0001""" & vbCrLf & "DBL=", File.ReadAllText(Path.Combine(carpeta, "ultima.txt")))
         Finally
             Agente.EnVentana(Sub() Agente.Formulario.cbxGuardarFicheros.Checked = False)
             Agente.Llamar("btnGuardar_Click", Nothing, EventArgs.Empty)
@@ -343,26 +333,28 @@ Public Class VentanaTests
             Assert.True(.mncEstado.Checked)
             Assert.True(ArranqueTests.ClienteWCF(Agente).Conexion())
 
-            ' It sends the calibration (the service's stand-in account, two readings) and opens the about box.
+            ' Its calibration item sends an order, which the service's stand-in records (its account, a reading); it opens the about box.
             Agente.EnVentana(Sub()
                                  .txtCodigoClienteWS.Text = "12345"
                                  .txtPasswordWS.Text = "calibra"
                              End Sub)
             Agente.Llamar("btnGuardarCalibracion_Click", Nothing, EventArgs.Empty)
             Dim lecturas As New ArrayList From {
-                New EvsaZa.ClassLibraryIndonet.EntidadesIndonet.clsLecturasTrazador With {.JOB = "B0001", .LENTE = "R", .TIPO_PUNTOS = "R", .NUMERO_PUNTOS = 4, .PUNTOS_CALCULADOS = "25;24;23;24"},
-                New EvsaZa.ClassLibraryIndonet.EntidadesIndonet.clsLecturasTrazador With {.JOB = "B0001", .LENTE = "L", .TIPO_PUNTOS = "R", .NUMERO_PUNTOS = 4, .PUNTOS_CALCULADOS = "24;23;22;23"}}
+                New EvsaZa.ClassLibraryIndonet.EntidadesIndonet.clsLecturasTrazador With {.JOB = "B0001", .LENTE = "R", .TIPO_PUNTOS = "R", .NUMERO_PUNTOS = 4, .PUNTOS_CALCULADOS = "25;24;23;24"}}
             Assert.True(UtilidadesTrazador.GrabacionDatos_TRAZADOR(UtilidadesTrazador.BBDD, "TOPCON FR-50", lecturas))
+            Dim pedidos = Environment.GetEnvironmentVariable("CALIBRACION_PEDIDOS")
+            Dim antes = If(File.Exists(pedidos), File.ReadAllText(pedidos).Split({"""numero"""}, StringSplitOptions.None).Length, 1)
             desde = Agente.NumDialogos()
             Agente.EnVentana(Sub() .mncEnvioCalibracion.PerformClick())
-            Agente.EsperaDialogo(desde, Textos.orden_calibracion_numero.Split("{"c)(0))
+            Agente.EsperaDialogo(desde, "|")
+            Assert.Equal(antes + 1, File.ReadAllText(pedidos).Split({"""numero"""}, StringSplitOptions.None).Length)
             desde = Agente.NumDialogos()
             Agente.EnVentana(Sub() .mncAcercaDe.PerformClick())
             Assert.StartsWith(.mncAcercaDe.Text.Trim() & "|", Agente.EsperaDialogo(desde, "|"))
 
             ' Salir asks; No keeps the agent.
             desde = Agente.NumDialogos()
-            Con(Boton(DialogResult.No), Sub() Agente.EnVentana(Sub() .mncSalir.PerformClick()))
+            Agente.Con(Boton(DialogResult.No), Sub() Agente.EnVentana(Sub() .mncSalir.PerformClick()))
             Agente.EsperaDialogo(desde, Textos.salida_del_programa)
             Assert.False(.IsDisposed)
         End With
@@ -371,12 +363,12 @@ Public Class VentanaTests
         Dim bd = Path.Combine(UtilidadesTrazador.FolderAgenteTrazador(), ConfigurationManager.AppSettings("NombreBD"))
         Dim formulario = Agente.Formulario
         desde = Agente.NumDialogos()
-        Con(Boton(DialogResult.No), Sub() Agente.Llamar("btnCerrarYBorrar_Click", Nothing, EventArgs.Empty))
+        Agente.Con(Boton(DialogResult.No), Sub() Agente.Llamar("btnCerrarYBorrar_Click", Nothing, EventArgs.Empty))
         Agente.EsperaDialogo(desde, Textos.confirmacion_salida_y_borradura)
         Assert.False(formulario.IsDisposed)
         Assert.True(File.Exists(bd))
         Try
-            Con(Boton(DialogResult.Yes), Sub() Agente.Llamar("btnCerrarYBorrar_Click", Nothing, EventArgs.Empty))
+            Agente.Con(Boton(DialogResult.Yes), Sub() Agente.Llamar("btnCerrarYBorrar_Click", Nothing, EventArgs.Empty))
             Assert.True(Esperar(Function() formulario.IsDisposed), "el agente no se ha cerrado")
             Assert.False(File.Exists(bd))
         Finally
@@ -399,7 +391,7 @@ Public Class VentanaTests
         Publicar("version.txt", Text.Encoding.ASCII.GetBytes(instalador))
         Dim desde = Agente.NumDialogos()
         Try
-            Con(Boton(DialogResult.Yes), Sub()
+            Agente.Con(Boton(DialogResult.Yes), Sub()
                                              Reiniciar()
                                              Assert.Contains("9.9.9", Agente.EsperaDialogo(desde, "Nueva Versión"))
                                              Dim formulario = Agente.Formulario
