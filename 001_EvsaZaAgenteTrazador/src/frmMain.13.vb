@@ -73,7 +73,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub AnularAvisosError(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBorrar.Click, btnGuardarConfiguracion.Click, btnGuardarCalibracion.Click, btnEnvioCalibracion.Click, btnCerrarYBorrar.Click
+    Private Sub AnularAvisosError(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBorrar.Click, btnGuardarConfiguracion.Click, btnCerrarYBorrar.Click
 
         ErroresCalibracion.SetError(txtCodigoClienteWS, "")
         ErroresCalibracion.SetError(txtPasswordWS, "")

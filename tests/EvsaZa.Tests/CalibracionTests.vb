@@ -19,12 +19,16 @@ Public Class CalibracionTests
 
     Private Sub Credenciales(ByVal cliente As String, ByVal password As String)
         Agente.EnVentana(Sub()
+                             ' A click reaches the button only with the window open on its tab; then back to the tray.
+                             Agente.Formulario.mncAbrirAgente.PerformClick()
+                             Agente.Formulario.TabControl1.SelectedTab = Agente.Formulario.tbpCalibracion
                              Agente.Formulario.txtCodigoClienteWS.Text = cliente
                              Agente.Formulario.txtPasswordWS.Text = password
                              Agente.Formulario.txtPersonaContactoWS.Text = "Ana"
                              Agente.Formulario.txtTelefonoWS.Text = "600111222"
+                             Agente.Formulario.btnGuardarCalibracion.PerformClick()
+                             Agente.Formulario.Hide()
                          End Sub)
-        Agente.Llamar("btnGuardarCalibracion_Click", Nothing, EventArgs.Empty)
     End Sub
 
     Private Function Enviar() As String
