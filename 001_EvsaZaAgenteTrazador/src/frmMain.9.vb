@@ -303,7 +303,7 @@ Partial Public Class frmMain
             Do While PuertoSerie.BytesToRead > 0
                 If Protocolo = "NIDEKStd" Then
                     ThreadLecturaPuerto = New Thread(AddressOf LecturaBytes_NIDEK)
-                ElseIf Protocolo = "NIDEKStd_900" Then
+                ElseIf Protocolo = "NIDEKStd_900" Or Protocolo = "NIDEK_NAVIS" Then
                     ThreadLecturaPuerto = New Thread(AddressOf LecturaBytes_NIDEK_900)
                 Else
                     'protocolo TRAZADOR ES=OMA
@@ -372,7 +372,7 @@ Partial Public Class frmMain
             'y uno si el numero es OMA
             'tengo que tener un lecturastrazador valido
             'para poder saber la variable lectura efectuada
-            If (LecturasTrazador.Count >= 2) Or (LecturasTrazador.Count = 1 And Protocolo = "NIDEKStd_900") Then
+            If (LecturasTrazador.Count >= 2) Or (LecturasTrazador.Count = 1 And (Protocolo = "NIDEKStd_900" Or Protocolo = "NIDEK_NAVIS")) Then
 
                 'Insercion de lectura en BBDD
                 'Comprobamos que los datos sean validos

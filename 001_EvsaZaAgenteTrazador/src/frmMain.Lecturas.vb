@@ -112,114 +112,11 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Recepción del NIDEK NAVIS: lee con el lector del 900, contesta al trazador y, con la
-    ''' lectura de uno o los dos ojos, la comprueba y la graba.
+    ''' Recepción del NIDEK NAVIS: la del 900, que lee con su lector y graba ya con la lectura
+    ''' de un ojo.
     ''' </summary>
     Private Sub RecepcionDeDatos_nidek_NAVIS()
-        Try
-            Dim sDatosQueLleganDelTrazador As String
-            Dim sInstruccion As String
-
-            If LecturasTrazador Is Nothing Then
-                LecturasTrazador = New ArrayList
-            End If
-
-            Do While PuertoSerie.BytesToRead > 0
-                ThreadLecturaPuerto = New Thread(AddressOf LecturaBytes_NIDEK_900)
-
-                ThreadLecturaPuerto.Priority = ThreadPriority.Highest
-                ThreadLecturaPuerto.SetApartmentState(ApartmentState.STA)
-                ThreadLecturaPuerto.IsBackground = True
-                ThreadLecturaPuerto.Start()
-
-                Thread.Sleep(1500)
-            Loop
-
-            'Formatear lo que se piensa escribir
-            sDatosQueLleganDelTrazador = UtilidadesTrazador.FormatoProtocolo(DatosTrazador, Protocolo, "<RS>")
-
-            'Escribirmos en el panel de lectura y respuesta
-            Me.BeginInvoke(New EscribeLectura(AddressOf Lectura), sDatosQueLleganDelTrazador)
-
-            sInstruccion = Agente_TRAZADOR.getDatos_TRAZADOR(sDatosQueLleganDelTrazador, BytesLeidos, LecturasTrazador)
-
-            BytesLeidos = Nothing
-            BytesLeidos = New ArrayList
-
-            'Enviamos la instruccion al trazador
-            PuertoSerie.WriteLine(UtilidadesTrazador.FormatoASCII(sInstruccion, Protocolo, "<RS>"))
-
-            Me.BeginInvoke(New EscribeRespuesta(AddressOf Respuesta), UtilidadesTrazador.FormatoProtocolo(sInstruccion, Protocolo, "<RS>"))
-
-            DatosTrazador = ""
-
-            'Por ultimo nos queda comprobar que no queden datos en el puerto
-            iCuentaComunicaciones += 1
-            If iCuentaComunicaciones = 16 Then
-                bFinalTransmision = True
-                Agente_TRAZADOR.getDatos_TRAZADOR(TotalBytes, LecturasTrazador)
-                bFinalTransmision = False
-            End If
-
-            If LecturasTrazador.Count >= 1 Then
-
-                If Not UtilidadesTrazador.LecturaTrazador_OK(LecturasTrazador) Then
-                    Dim oExcepcionTrazador As New EvsaZa.AgenteTrazador.Excepciones.ExcepcionTrazador(4)
-                    LogAgenteTrazador.EscribirEventLog(oExcepcionTrazador.ToString, "RECEPCIÓN DE DATOS (Nidek NAVIS)")
-                    MsgBox(oExcepcionTrazador.ToString, MsgBoxStyle.Critical, Me.Text.Trim)
-                    Exit Sub
-                End If
-
-                Dim strCircunOD As String = ""
-                Dim strCircunOI As String = ""
-                Dim WResp As MsgBoxResult = MsgBoxResult.Yes
-                Dim WdifLeidos As String
-
-                For Each lect As clsLecturasTrazador In LecturasTrazador
-                    If lect.TIPO_PUNTOS = "R" And (lect.LENTE = "R" Or lect.LENTE = "L") Then
-                        If lect.LENTE = "R" Then strCircunOD = lect.CIRCUNFERENCIA Else strCircunOI = lect.CIRCUNFERENCIA
-                        If UtilidadesTrazador.bMiraDiferenciaRadios(lect.PUNTOS_ORIGINALES, Dif_Radio) Then
-                            WdifLeidos = "Se ha detectado una diferencia de más de " & CDbl(Dif_Radio) / 100 & vbCr & "mm entre algun punto de la lectura." & vbCr
-                            WdifLeidos = WdifLeidos & "¿Desea guardar la lectura?"
-                            WResp = MsgBox(WdifLeidos, CType(MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, MsgBoxStyle), "Atención")
-                            If WResp = MsgBoxResult.No Then Exit For
-                        End If
-                    End If
-                Next
-
-                'MIRAR DIFERENCIAS DE PERIMETRO
-                If WResp = MsgBoxResult.Yes Then
-                    WResp = oMiraSiDifPerimetro(strCircunOD, strCircunOI)
-                End If
-
-                If WResp = MsgBoxResult.Yes Then
-                    If CBool(Agente_TRAZADOR.saveDatos_TRAZADOR(UtilidadesTrazador.BBDD, LecturasTrazador)) = True Then
-                        Me.Invoke(New EscribeClausura(AddressOf Clausura), StrDup(30, "="))
-                        Me.Invoke(New ReinicioEstructuras(AddressOf ReinicioEstructurasParaLectura))
-                        Me.Invoke(New LimpiarPantalla(AddressOf Limpieza))
-                    End If
-                Else
-                    Me.Invoke(New EscribeClausura(AddressOf EscribeGuionesFinales), StrDup(30, "="))
-                    Me.Invoke(New ReinicioEstructuras(AddressOf ReinicioEstructurasParaLectura))
-                    Me.Invoke(New LimpiarPantalla(AddressOf Limpieza))
-                End If
-
-                LecturasTrazador = Nothing
-            End If
-
-        Catch exThreads As System.Threading.ThreadStartException
-            LogAgenteTrazador.EscribirEventLog(exThreads.ToString, "RECEPCIÓN DE DATOS (Nidek NAVIS)")
-        Catch ex As Exception
-            LogAgenteTrazador.EscribirEventLog(ex.ToString, "RECEPCIÓN DE DATOS (Nidek NAVIS)")
-            Throw ex
-        Finally
-            BytesLeidos = New ArrayList
-            Decompresion = False
-
-            EsValorAbsoluto = False
-            RestarSiguiente = False
-        End Try
-
+        RecepcionDeDatos_nidek_900()
     End Sub
 
 #End Region
