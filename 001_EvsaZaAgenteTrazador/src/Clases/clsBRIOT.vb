@@ -229,25 +229,24 @@ Namespace Clases
                                             LenteTrama = TrcFmt_Vbles(2).ToString.Trim.ToUpper
                                         End If
 
-                                        ' Side R takes the Puente values. Any other side first
-                                        ' closes the points still pending from the previous side,
-                                        ' then takes the Corneal values.
+                                        ' Each side first closes the points still pending from the
+                                        ' previous side. Side R takes the Puente values, any other
+                                        ' side the Corneal values.
+                                        If Not String.IsNullOrEmpty(LecturasTrazador_Obj.PUNTOS_ORIGINALES) Then
+
+                                            ' Each point is stored followed by ";", so the last
+                                            ' separator is cut before the reading is added.
+                                            LecturasTrazador_Obj.PUNTOS_ORIGINALES = Mid(LecturasTrazador_Obj.PUNTOS_ORIGINALES, 1, LecturasTrazador_Obj.PUNTOS_ORIGINALES.Length - 1)
+                                            LecturasTrazador.Add(LecturasTrazador_Obj)
+
+                                            UtilidadesTrazador.DuplicacionRegistro(LecturasTrazador_Obj)
+                                        End If
                                         If LenteTrama = "R" Then
                                             LecturasTrazador_Obj.CIRCUNFERENCIA = Puente.CIRCUNFERENCIA
                                             LecturasTrazador_Obj.ALTURA_BOX = Puente.ALTURA_BOX
                                             LecturasTrazador_Obj.ANCHURA_BOX = Puente.ANCHURA_BOX
                                             LecturasTrazador_Obj.BASEGAFA = Puente.BASEGAFA
                                         Else
-
-                                            If Not String.IsNullOrEmpty(LecturasTrazador_Obj.PUNTOS_ORIGINALES) Then
-
-                                                ' Each point is stored followed by ";", so the last
-                                                ' separator is cut before the reading is added.
-                                                LecturasTrazador_Obj.PUNTOS_ORIGINALES = Mid(LecturasTrazador_Obj.PUNTOS_ORIGINALES, 1, LecturasTrazador_Obj.PUNTOS_ORIGINALES.Length - 1)
-                                                LecturasTrazador.Add(LecturasTrazador_Obj)
-
-                                                UtilidadesTrazador.DuplicacionRegistro(LecturasTrazador_Obj)
-                                            End If
                                             LecturasTrazador_Obj.CIRCUNFERENCIA = Corneal.CIRCUNFERENCIA
                                             LecturasTrazador_Obj.ALTURA_BOX = Corneal.ALTURA_BOX
                                             LecturasTrazador_Obj.ANCHURA_BOX = Corneal.ANCHURA_BOX
@@ -276,7 +275,7 @@ Namespace Clases
                                     End If
 
                                     If ProtocoloANSREQ <> "INI" Then
-                                        If LecturasTrazador_Obj.TIPO_PUNTOS <> "A" Then
+                                        If LecturasTrazador_Obj.TIPO_PUNTOS <> "A" AndAlso LecturasTrazador_Obj.TIPO_PUNTOS <> "G" Then
                                             LecturasTrazador_Obj.PUNTOS_ORIGINALES = Mid(LecturasTrazador_Obj.PUNTOS_ORIGINALES, 1, LecturasTrazador_Obj.PUNTOS_ORIGINALES.Length - 1)
                                             LecturasTrazador.Add(LecturasTrazador_Obj)
 
@@ -393,6 +392,9 @@ Namespace Clases
                 ' Every failure inside the Try is answered with a bare "<NAK>" and the method does
                 ' not throw. This covers a missing checksum label, a field without "=", a
                 ' non-numeric checksum and a missing <STOP>.
+                For x As Integer = LecturasTrazador.Count - 1 To Lecturas_Anterior Step -1
+                    LecturasTrazador.RemoveAt(x)
+                Next
                 Return "<NAK>"
             Finally
                 LecturasTrazador_Obj = Nothing
