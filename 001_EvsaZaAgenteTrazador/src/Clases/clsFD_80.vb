@@ -387,15 +387,16 @@ Namespace Clases
                                     ' conversion. A non-numeric value throws.
                                     iIndex = aDatosZFMT(1)
 
-                                    ' The side is the fourth field only when there are exactly
-                                    ' five fields, otherwise the third. Unlike TRCFMT, only a
-                                    ' literal "R" selects the _0 reading.
-                                    If aDatosZFMT.Length = 5 Then
+                                    ' The side is the fourth field when there are four or more
+                                    ' fields, otherwise the third. As in TRCFMT, "B" is taken as
+                                    ' "R" and selects the _0 reading.
+                                    If aDatosZFMT.Length >= 4 Then
                                         sLENTE = aDatosZFMT(3).ToString.Trim.ToUpper
                                     Else
                                         'Cuando el marco va rotado rediseño el derecho existente i creo uno izquierdo
                                         sLENTE = aDatosZFMT(2).ToString.Trim.ToUpper
                                     End If
+                                    If sLENTE = "B" Then sLENTE = "R"
 
                                     ' When both readings are empty, only the header of the chosen
                                     ' side is reset. Otherwise that side's pending points are
@@ -803,9 +804,11 @@ Namespace Clases
             Catch exCRC As Exception
 
                 ' Any exception answers <NAK>. This covers a missing CRC tag, a tag not in
-                ' PROTOCOLO.DATOS, a non-numeric field or a short TRCFMT. Readings already added
-                ' to LecturasTrazador in this call stay in the list, because only the CRC mismatch
-                ' path removes them.
+                ' PROTOCOLO.DATOS, a non-numeric field or a short TRCFMT. As on a CRC mismatch,
+                ' the readings added to LecturasTrazador in this call are removed.
+                For i = LecturasTrazador.Count - 1 To NumRegistrosLeidosAntes Step -1
+                    LecturasTrazador.RemoveAt(i)
+                Next
                 Return "<NAK>"
 
             Finally
