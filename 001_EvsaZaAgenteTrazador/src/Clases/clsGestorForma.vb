@@ -139,8 +139,8 @@ Namespace Clases
 
         ''' <summary>
         ''' The received count is taken from LongitudMinima, not counted from the readings. A and ZA
-        ''' start with two slots so InicializarForma replaces them unless the readings supply enough
-        ''' angles. The type is always Forma.
+        ''' start with two slots so InicializarForma replaces A unless a G reading supplies angles,
+        ''' and ZA unless its reading supplies enough. The type is always Forma.
         ''' </summary>
         Public Sub New(ByVal LecturasTrazador As ArrayList, ByVal LongitudMinima As Integer, ByVal NumPtsDeseados As Integer)
 
@@ -270,8 +270,8 @@ Namespace Clases
 
         ''' <summary>
         ''' Loads each reading by TIPO_PUNTOS: R goes into R, A into Z, G into A, and any other code
-        ''' into ZA. Angle fields are in hundredths of a degree. R and Z end up exactly as long as
-        ''' their reading.
+        ''' into ZA. Angle fields are in hundredths of a degree. R, Z and A keep at least the slots
+        ''' of dimension, or more when their reading is longer.
         ''' </summary>
         Private Sub InicializarForma(ByVal LecturasTrazador As ArrayList, ByVal dimension As Integer)
 
@@ -288,14 +288,14 @@ Namespace Clases
 
                         Select Case .TIPO_PUNTOS
                             Case "R"
-                                ReDim Me.R(DatosTrazador.Length - 1)
+                                ReDim Me.R(Math.Max(dimension, DatosTrazador.Length - 1))
 
                                 For i = 0 To DatosTrazador.Length - 1
                                     Me.R(i) = Val(DatosTrazador(i))
                                 Next
 
                             Case "A"
-                                ReDim Me.Z(DatosTrazador.Length - 1)
+                                ReDim Me.Z(Math.Max(dimension, DatosTrazador.Length - 1))
 
                                 For i = 0 To DatosTrazador.Length - 1
                                     Me.Z(i) = Val(DatosTrazador(i))
@@ -305,7 +305,7 @@ Namespace Clases
                             Case "G"
                                 'ok Grados en grados enteros
                                 ReDim Me.A(dimension)
-                                ReDim Me.A(DatosTrazador.Length - 1)
+                                ReDim Me.A(Math.Max(dimension, DatosTrazador.Length - 1))
 
                                 For i = 0 To DatosTrazador.Length - 1
                                     Me.A(i) = Val(DatosTrazador(i)) / 100
@@ -322,17 +322,16 @@ Namespace Clases
                         End Select
                     End With
                 Next
-                ' An angle list shorter than dimension is replaced by even spacing, including the
-                ' two-slot default from the constructor. It gets dimension values from 0 in steps
-                ' of 360 / dimension, plus a last slot left at 0. Example: dimension 600 gives 0,
-                ' 0.6, up to 359.4.
+                ' Without a G reading, the two-slot default from the constructor is replaced by
+                ' even spacing of the received points. It gets one value per received point from 0
+                ' in steps of 360 / received count. Example: 600 points give 0, 0.6, up to 359.4.
                 If Me.A.Length < dimension Then
                     ReDim Me.A(dimension)
 
                     Incremento = 0
-                    For i = 0 To dimension - 1
+                    For i = 0 To Me.numeroPuntosRecibidos - 1
                         Me.A(i) = Incremento
-                        Incremento += (360 / dimension)
+                        Incremento += (360 / Me.numeroPuntosRecibidos)
                     Next
                 End If
                 If Me.ZA.Length < dimension Then
@@ -635,7 +634,7 @@ Namespace Clases
             ' Inserts a point at 0 degrees and a closing copy at 360 when the trace starts more
             ' than 2 degrees in. It writes up to index (count on entry + 1), so the arrays need
             ' two free slots past the data. Once A(0) is 0, a repeat call returns at once.
-            Dim delta, x1, y1, x2, y2, m, b, xp As Double
+            Dim delta, x1, y1, x2, y2, m, b, xp, huecoA As Double
             Dim i As Integer
 
             Try
@@ -644,13 +643,18 @@ Namespace Clases
                         Exit Sub
                     End If
                 End If
-                ' For Forma, both A(0) and ZA(0) must exceed 2 before anything moves.
-                ' Inicializacion sets ZA(0) to 0 for Angulos_Z, so after it this check always
-                ' returns for that type.
+                ' Angulos_Z keeps its measured height angles in A, so its start is tested there
+                ' as well.
                 If Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Forma Or Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Angulos_Z Then
-                    If Me.ZA(0) <= 2 Then
+                    If Me.A(0) <= 2 Then
                         Exit Sub
                     End If
+                End If
+
+                If Me.A.Length < Me.numeroPuntosRecibidos + 2 Then
+                    ReDim Preserve Me.A(Me.numeroPuntosRecibidos + 1)
+                    ReDim Preserve Me.R(Me.numeroPuntosRecibidos + 1)
+                    ReDim Preserve Me.Z(Me.numeroPuntosRecibidos + 1)
                 End If
 
                 'mover puntos
@@ -663,6 +667,7 @@ Namespace Clases
                     End If
                     If Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Forma Or Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Angulos_Z Then
                         Me.Z(i) = Me.Z(i - 1)
+                        Me.A(i) = Me.A(i - 1)
                     End If
                 Next
                 ' This first increase counts the shifted points plus slot 0. The second one below
@@ -695,13 +700,14 @@ Namespace Clases
                 End If
                 If Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Forma Or Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Angulos_Z Then
                     ' The height at 0 is a weighted mix of the first and last real heights, using
-                    ' their angles in ZA. It is then repeated in the closing slot so the contour
+                    ' their angles in A. It is then repeated in the closing slot so the contour
                     ' starts and ends at the same height.
-                    Me.Z(0) = (1 - Me.ZA(1)) * Me.Z(1) + (1 - (Me.ZA(Me.numeroPuntosRecibidos - 1) - 360)) * Me.Z(Me.numeroPuntosRecibidos - 1)
+                    huecoA = Me.A(1) - (Me.A(Me.numeroPuntosRecibidos - 1) - 360)
+                    Me.Z(0) = (1 - Me.A(1) / huecoA) * Me.Z(1) + (1 - (360 - Me.A(Me.numeroPuntosRecibidos - 1)) / huecoA) * Me.Z(Me.numeroPuntosRecibidos - 1)
                     Me.Z(CInt(Me.numeroPuntosRecibidos)) = Me.Z(0)
                 End If
 
-                If Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Forma Or Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Radios_R Then
+                If Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Forma Or Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Radios_R Or Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Angulos_Z Then
                     Me.A(0) = 0
                     Me.A(CInt(Me.numeroPuntosRecibidos)) = 360
                 End If
@@ -728,19 +734,19 @@ Namespace Clases
         Private Sub AjustarUltimoPunto()
             Try
                 ' A last angle within 0.6 degree of 360 counts as already closed. Otherwise the
-                ' last slot takes point 0's radius or height with angle 360, and the count grows
+                ' slot after the last point takes point 0's radius or height with angle 360, and the count grows
                 ' by one. Both branches test A, also for Angulos_Z.
                 If Me.A(Me.numeroPuntosRecibidos - 1) < 359.4 Then
                     If Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Forma Or Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Radios_R Then
                         If Me.A(Me.numeroPuntosRecibidos - 1) < 359.4 Then
-                            Me.R(Me.numeroPuntosRecibidos - 1) = Me.R(0)
-                            Me.A(Me.numeroPuntosRecibidos - 1) = 360
+                            Me.R(Me.numeroPuntosRecibidos) = Me.R(0)
+                            Me.A(Me.numeroPuntosRecibidos) = 360
                         End If
                     End If
                     If Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Forma Or Me.TipoDatos = Enumeraciones.eTipoDatosTrazador.Angulos_Z Then
                         If Me.A(Me.numeroPuntosRecibidos - 1) < 359.4 Then
-                            Me.Z(Me.numeroPuntosRecibidos - 1) = Me.Z(0)
-                            Me.A(Me.numeroPuntosRecibidos - 1) = 360
+                            Me.Z(Me.numeroPuntosRecibidos) = Me.Z(0)
+                            Me.A(Me.numeroPuntosRecibidos) = 360
                         End If
                     End If
                     Me.numeroPuntosRecibidos += 1
