@@ -500,11 +500,10 @@ Namespace Clases
                             'Empaquetando datos para grabacion
                             crc16 = CUShort(Aux(1))
 
-                            ' The open reading is added only when the list already holds at least
-                            ' one reading. PenultimaLectura is chosen whenever it has a point
-                            ' type, otherwise UltimaLectura.
-                            If LecturasTrazador.Count > 0 Then
-                                If String.IsNullOrEmpty(PenultimaLectura.TIPO_PUNTOS) Then
+                            ' The open reading is added only when it holds points. UltimaLectura
+                            ' is chosen for lens "R", otherwise PenultimaLectura.
+                            If (Lente = "R" AndAlso Not String.IsNullOrEmpty(UltimaLectura.PUNTOS_ORIGINALES)) OrElse (Lente <> "R" AndAlso Not String.IsNullOrEmpty(PenultimaLectura.PUNTOS_ORIGINALES)) Then
+                                If Lente = "R" Then
                                     UltimaLectura.PUNTOS_ORIGINALES = Mid(UltimaLectura.PUNTOS_ORIGINALES, 1, UltimaLectura.PUNTOS_ORIGINALES.Length - 1)
                                     LecturasTrazador.Add(UltimaLectura)
                                 Else
@@ -580,7 +579,10 @@ Namespace Clases
 
             Catch ex As Exception
                 ' Any exception, including a protocol error, becomes "<NAK>". Readings already
-                ' added in this call stay in the list.
+                ' added in this call are removed from the list.
+                For i As Integer = (LecturasTrazador.Count - 1) To len_LecturasTrazador Step -1
+                    LecturasTrazador.RemoveAt(i)
+                Next
                 Return "<NAK>"
             Finally
                 UltimaLectura = Nothing
