@@ -298,15 +298,16 @@ Namespace Clases
                                 Dim properties As String = arrDatos(1).ToString.Trim
                                 arrLectura = properties.Split(";")
                                 ' The point count must be an integer, or the conversion throws and
-                                ' the reply becomes "<NAK>". ZFMT needs exactly five parts to read
-                                ' the side at index 3, unlike TRCFMT, which accepts four or more.
+                                ' the reply becomes "<NAK>". As with TRCFMT, four or more parts
+                                ' put the side at index 3, and "B" is taken as "R".
                                 Dim z As Integer = CType((arrLectura(1)), Integer)
 
-                                If arrLectura.Length = 5 Then
+                                If arrLectura.Length >= 4 Then
                                     Lente = arrLectura(3).ToString.Trim.ToUpper
                                 Else
                                     Lente = arrLectura(2).ToString.Trim.ToUpper
                                 End If
+                                If Lente = "B" Then Lente = "R"
 
                                 ' When neither side has pending points, nothing is flushed.
                                 ' Otherwise only this side's accumulator is closed.
@@ -514,7 +515,7 @@ Namespace Clases
                     End Select
                 Next
 
-                Dim DatosREQ As String = ""
+                Dim DatosREQ As String = "ANS=" & respuesta & FINAL_CAMPO_RESPUESTA
 
                 Dim crcCalc As UInt16
 
@@ -611,7 +612,7 @@ Namespace Clases
                     ' formatted reply plus the end-of-data tag.
                     DatosREQ = "<ACK>" & IIf(bInicioLeerTrama, "<START>", "") _
                                 & IIf(ENVIAR_CRC = "S", DatosREQ & PROTOCOLO.FINAL_DATOS_TAG & "CRC=" & UtilidadesTrazador.CRC16_BigEndian(UtilidadesTrazador.FormatoASCII(DatosREQ & PROTOCOLO.FINAL_DATOS_TAG, PROTOCOLO.CODIGO, PROTOCOLO.FINAL_DATOS_TAG).ToCharArray()), DatosREQ)
-                    DatosREQ = DatosREQ & "ANS=INI" & FINAL_CAMPO_RESPUESTA & "<STOP>"
+                    DatosREQ = DatosREQ & "<STOP>"
 
                 End If
 
@@ -619,8 +620,11 @@ Namespace Clases
 
             Catch ex As Exception
                 ' Any exception, including ExcepcionProtocol from an unknown tag or a missing
-                ' checksum tag, becomes "<NAK>". Readings already added in this call are not
-                ' rolled back on this path.
+                ' checksum tag, becomes "<NAK>". As on a checksum mismatch, the readings added
+                ' in this call are removed.
+                For cont As Integer = LecturasTrazador.Count - 1 To Lecturas_Trazador Step -1
+                    LecturasTrazador.RemoveAt(cont)
+                Next
                 Return "<NAK>"
             Finally
                 Lectura_Trazador = Nothing 'Forzamos a nothing la destrucción del objeto
