@@ -95,7 +95,7 @@ Public Class clsOMA_Generic
     Public Function getDatos_TRAZADOR(ByVal DatosProtocolo As String, ByVal BytesLeidos As ArrayList, ByRef LecturasTrazador As ArrayList, Optional ByVal bTotalBytes() As Byte = Nothing) As String Implements ITrazador.getDatos_TRAZADOR
 
         ' Count on entry. A checksum mismatch removes everything from this index on. The exception
-        ' path below does not use it, so readings added before an exception stay in the list.
+        ' path below does the same, so readings added before an exception leave the list.
         Dim tamaño As Integer = LecturasTrazador.Count 'Para controlar si hemos parseado datos
 
         Dim cadena_datos_protocolo As String
@@ -202,7 +202,11 @@ Public Class clsOMA_Generic
             'Formato que trabaja con ACK el protoolo
             'Eliminamos el STOP antes de buscar el checksum que se encuentra 
             If bConStart = True Then
-                DatosProtocolo = Mid(DatosProtocolo, DatosProtocolo.IndexOf("<START>") + "<START>".Length + 1)
+                If DatosProtocolo.IndexOf("<START>") >= 0 Then
+                    DatosProtocolo = Mid(DatosProtocolo, DatosProtocolo.IndexOf("<START>") + "<START>".Length + 1)
+                ElseIf DatosProtocolo.StartsWith("<ACK>") = True Then
+                    DatosProtocolo = Mid(DatosProtocolo, "<ACK>".Length + 1)
+                End If
 
             End If
 
@@ -427,10 +431,10 @@ Public Class clsOMA_Generic
                                 ' A non-numeric count throws here and the frame gets <NAK>.
                                 Dim num_Puntos As Integer = elem_split(1)
 
-                                ' The eye code is at index 3 only with exactly five fields,
+                                ' The eye code is at index 3 with four or more fields,
                                 ' otherwise at index 2. B is not mapped to R here, so only a
                                 ' literal R feeds lectTR_3D.
-                                If elem_split.Length = 5 Then
+                                If elem_split.Length >= 4 Then
                                     sSumaBytesValidacion = elem_split(3).ToString.Trim.ToUpper
                                 Else
 
@@ -826,7 +830,10 @@ Public Class clsOMA_Generic
         Catch ex As Exception
             ' Any exception ends here as a bare "<NAK>" with no <START> or <STOP>. Causes include
             ' a missing checksum tag, a line without "=", a non-numeric count or CRC, or an empty
-            ' block closed by an A or ZA line. Readings already added are left in place.
+            ' block closed by an A or ZA line. Readings added by this call are removed.
+            For z As Integer = LecturasTrazador.Count - 1 To tamaño Step -1
+                LecturasTrazador.RemoveAt(z)
+            Next
             getDatos_TRAZADOR = "<NAK>"
         Finally
             lectTR = Nothing
