@@ -627,6 +627,10 @@ Namespace Clases
                     'Tratamos de capturar, la desconexión del puerto COM.
                 Catch ex As Exception
                     BufferComando_Trazador = "<NAK>"
+                    'Se eliminan las lecturas añadidas en esta trama.
+                    For iLectura As Integer = LecturasTrazador.Count - 1 To iTotalRegistros Step -1
+                        LecturasTrazador.RemoveAt(iLectura)
+                    Next iLectura
                 End Try
             Finally
                 RegistroOjoDerecho = Nothing
