@@ -238,6 +238,13 @@ Namespace Clases
                             ' Eye R takes the index 0 box data, and any other letter takes index
                             ' 1.
                             If vOjo = "R" Then
+                                If Not String.IsNullOrEmpty(RegistroTrazador.PUNTOS_ORIGINALES) Then
+                                    RegistroTrazador.PUNTOS_ORIGINALES = Mid(RegistroTrazador.PUNTOS_ORIGINALES, 1, RegistroTrazador.PUNTOS_ORIGINALES.Length - 1) 'anulamos el último caracter ";"
+                                    LecturasTrazador.Add(RegistroTrazador)
+
+                                    UtilidadesTrazador.DuplicacionRegistro(RegistroTrazador)
+                                End If
+
                                 RegistroTrazador.CIRCUNFERENCIA = bOjos(0).CIRCUNFERENCIA
                                 RegistroTrazador.ALTURA_BOX = bOjos(0).ALTURA_BOX
                                 RegistroTrazador.ANCHURA_BOX = bOjos(0).ANCHURA_BOX
@@ -280,7 +287,7 @@ Namespace Clases
                             End If
                             If TipoMsg = "INI" Then Continue For
 
-                            If RegistroTrazador.TIPO_PUNTOS <> "A" Then
+                            If RegistroTrazador.TIPO_PUNTOS <> "A" AndAlso RegistroTrazador.TIPO_PUNTOS <> "G" Then
                                 RegistroTrazador.PUNTOS_ORIGINALES = Mid(RegistroTrazador.PUNTOS_ORIGINALES, 1, RegistroTrazador.PUNTOS_ORIGINALES.Length - 1) 'anulamos el último caracter ";"
                                 LecturasTrazador.Add(RegistroTrazador)
 
@@ -376,6 +383,9 @@ Namespace Clases
                 ' Any parsing or conversion failure is answered with "<NAK>" instead of
                 ' propagating.
                 MensajeContinuacion = "<NAK>"
+                For iBorrar As Integer = LecturasTrazador.Count - 1 To iRegistroInicio Step -1
+                    LecturasTrazador.RemoveAt(iBorrar)
+                Next
             Finally
                 RegistroTrazador = Nothing
             End Try
