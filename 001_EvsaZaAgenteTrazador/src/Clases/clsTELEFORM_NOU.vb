@@ -78,8 +78,12 @@ Public Class clsTELEFORM_NOU
             DATOS = FormatoASCII(DATOS, PROTOCOLO.CODIGO, PROTOCOLO.FINAL_DATOS_TAG)
             Dim LecturaConMacro As Boolean
             If Not (DatosProtocolo.StartsWith("REQ") Or DatosProtocolo.StartsWith("ANS")) Then
-                LecturaConMacro = True
-                DatosProtocolo = Mid(DatosProtocolo, DatosProtocolo.IndexOf("<START>") + "<START>".Length + 1)
+                LecturaConMacro = DatosProtocolo.IndexOf("<START>") >= 0
+                If LecturaConMacro Then
+                    DatosProtocolo = Mid(DatosProtocolo, DatosProtocolo.IndexOf("<START>") + "<START>".Length + 1)
+                ElseIf DatosProtocolo.StartsWith("<ACK>") Then
+                    DatosProtocolo = Mid(DatosProtocolo, "<ACK>".Length + 1)
+                End If
             Else
                 LecturaConMacro = False
             End If
@@ -204,23 +208,23 @@ Public Class clsTELEFORM_NOU
                             End If
                             ' Side "R" takes the values at index 0 of each measurement field; any
                             ' other side takes index 1.
+                            If Not String.IsNullOrEmpty(FORMA_TELEFORMNOU.PUNTOS_ORIGINALES) Then
+                                ' Each point is stored with a trailing ";", and this drops the
+                                ' last one. Example: "1;2;3;" becomes "1;2;3".
+                                FORMA_TELEFORMNOU.PUNTOS_ORIGINALES = Mid(FORMA_TELEFORMNOU.PUNTOS_ORIGINALES, 1, FORMA_TELEFORMNOU.PUNTOS_ORIGINALES.Length - 1)
+                                ' A reading for either side closes the points collected so
+                                ' far before this side's box values replace them.
+                                ' DuplicacionRegistro must run after Add and before the fields
+                                ' are reset, as in every other flush.
+                                LecturasTrazador.Add(FORMA_TELEFORMNOU)
+                                DuplicacionRegistro(FORMA_TELEFORMNOU)
+                            End If
                             If TIPO_LENTE = "R" Then
                                 FORMA_TELEFORMNOU.CIRCUNFERENCIA = OjoIzquierdo.CIRCUNFERENCIA
                                 FORMA_TELEFORMNOU.ALTURA_BOX = OjoIzquierdo.ALTURA_BOX
                                 FORMA_TELEFORMNOU.ANCHURA_BOX = OjoIzquierdo.ANCHURA_BOX
                                 FORMA_TELEFORMNOU.BASEGAFA = OjoIzquierdo.BASEGAFA
                             Else
-                                If Not String.IsNullOrEmpty(FORMA_TELEFORMNOU.PUNTOS_ORIGINALES) Then
-                                    ' Each point is stored with a trailing ";", and this drops the
-                                    ' last one. Example: "1;2;3;" becomes "1;2;3".
-                                    FORMA_TELEFORMNOU.PUNTOS_ORIGINALES = Mid(FORMA_TELEFORMNOU.PUNTOS_ORIGINALES, 1, FORMA_TELEFORMNOU.PUNTOS_ORIGINALES.Length - 1)
-                                    ' A reading for another side closes the points collected so
-                                    ' far before this side's box values replace them.
-                                    ' DuplicacionRegistro must run after Add and before the fields
-                                    ' are reset, as in every other flush.
-                                    LecturasTrazador.Add(FORMA_TELEFORMNOU)
-                                    DuplicacionRegistro(FORMA_TELEFORMNOU)
-                                End If
                                 FORMA_TELEFORMNOU.CIRCUNFERENCIA = OjoDerecho.CIRCUNFERENCIA
                                 FORMA_TELEFORMNOU.ALTURA_BOX = OjoDerecho.ALTURA_BOX
                                 FORMA_TELEFORMNOU.ANCHURA_BOX = OjoDerecho.ANCHURA_BOX
@@ -241,7 +245,7 @@ Public Class clsTELEFORM_NOU
                                 Throw New ExcepcionProtocol(PROTOCOLO.DESCRICION)
                             End If
                             If REQ_ANS <> "INI" Then
-                                If FORMA_TELEFORMNOU.TIPO_PUNTOS <> "A" Then
+                                If FORMA_TELEFORMNOU.TIPO_PUNTOS <> "A" AndAlso FORMA_TELEFORMNOU.TIPO_PUNTOS <> "G" Then
                                     ' If no points were collected, Length - 1 is -1, Mid throws
                                     ' and the reply is <NAK>.
                                     FORMA_TELEFORMNOU.PUNTOS_ORIGINALES = Mid(FORMA_TELEFORMNOU.PUNTOS_ORIGINALES, 1, FORMA_TELEFORMNOU.PUNTOS_ORIGINALES.Length - 1)
@@ -320,6 +324,9 @@ Public Class clsTELEFORM_NOU
         Catch ex As Exception
             ' Any exception, including a missing "=" value or a bad number, is answered with <NAK>
             ' and not rethrown.
+            For i As Integer = LecturasTrazador.Count - 1 To nLecturasIniciales Step -1
+                LecturasTrazador.RemoveAt(i)
+            Next
             Return "<NAK>"
         Finally
             FORMA_TELEFORMNOU = Nothing
