@@ -81,11 +81,16 @@ Public Class clsTESS
             datosProtocoloTotal = UtilidadesTrazador.FormatoASCII(datosProtocoloTotal, PROTOCOLO.CODIGO, PROTOCOLO.FINAL_DATOS_TAG)
 
             Dim abrir_conexcion As Boolean
-            ' Frames that don't begin with REQ or ANS are taken to carry <START>. Everything up to
-            ' it is dropped, and the reply gets its own <START> after <ACK>.
+            ' Frames that don't begin with REQ or ANS may carry <START>. Everything up to it is
+            ' dropped, and the reply gets its own <START> after <ACK>. Without it, only a leading
+            ' <ACK> is dropped.
             If Not (DatosProtocolo.StartsWith("REQ") Or DatosProtocolo.StartsWith("ANS")) Then
-                abrir_conexcion = True
-                DatosProtocolo = Mid(DatosProtocolo, DatosProtocolo.IndexOf("<START>") + "<START>".Length + 1)
+                abrir_conexcion = DatosProtocolo.Contains("<START>")
+                If abrir_conexcion Then
+                    DatosProtocolo = Mid(DatosProtocolo, DatosProtocolo.IndexOf("<START>") + "<START>".Length + 1)
+                ElseIf DatosProtocolo.StartsWith("<ACK>") Then
+                    DatosProtocolo = Mid(DatosProtocolo, "<ACK>".Length + 1)
+                End If
             Else
                 abrir_conexcion = False
             End If
@@ -459,7 +464,6 @@ Public Class clsTESS
                         End If
                         str_Checksum &= "STATUS=0" & FINAL_CAMPO
                         encolar_ini = False
-                        str_Checksum &= Me.PROTOCOLO.FINAL_DATOS_TAG
                     ElseIf pedido_lectura = False And encolar_ini = True Then
                         ' ANS=INI with no request: the reply sends back the formats captured from
                         ' the INI frame. ZFMT is added only when one was captured.
@@ -496,6 +500,9 @@ Public Class clsTESS
             End If
             Return str_Checksum
         Catch ex As Exception
+            For i As Integer = LecturasTrazador.Count - 1 To LecturasTrazador_original Step -1
+                LecturasTrazador.RemoveAt(i)
+            Next
             Return "<NAK>"
         Finally
             lectura_R = Nothing
