@@ -303,13 +303,14 @@ Namespace Clases
                             ' This is an implicit String-to-Integer conversion, so a non-numeric
                             ' point count throws and the frame is answered with "<NAK>".
                             NumeroPuntos = objDato(1)
-                            ' Unlike TRCFMT, the eye is read from the fourth field only when there
-                            ' are exactly five fields.
-                            If objDato.Length = 5 Then
+                            ' As in TRCFMT, the eye is the fourth field when there are at least
+                            ' four, otherwise the third, and "B" is taken as "R".
+                            If objDato.Length >= 4 Then
                                 LENTE = objDato(3).ToString.Trim.ToUpper
                             Else
                                 LENTE = objDato(2).ToString.Trim.ToUpper
                             End If
+                            If LENTE = "B" Then LENTE = "R"
                             If String.IsNullOrEmpty(LecturaIzquierda.PUNTOS_ORIGINALES) And String.IsNullOrEmpty(LecturaDerecha.PUNTOS_ORIGINALES) Then
                                 If LENTE = "R" Then
                                     LecturaIzquierda.NUMERO_PUNTOS = NumeroPuntos
@@ -601,7 +602,10 @@ Namespace Clases
             Catch ex As Exception
 
                 ' Any parsing or conversion error ends in a bare "<NAK>" with no <START> or <STOP>
-                ' framing.
+                ' framing, and the readings added in this call are removed.
+                For i As Integer = LecturasTrazador.Count - 1 To iNumLecturasAnteriores Step -1
+                    LecturasTrazador.RemoveAt(i)
+                Next
                 Getdatos_TRAZADOR = "<NAK>"
 
             Finally
