@@ -234,7 +234,7 @@ Public Class IniFile
         If Not My.Computer.FileSystem.FileExists(strFilename) Then
             Exit Sub
         End If
-        cadena = My.Computer.FileSystem.ReadAllText(strFilename)
+        cadena = My.Computer.FileSystem.ReadAllText(strFilename, System.Text.Encoding.Default)
 
         ' CRLF becomes CRCR and then a single CR, so every line ends in CR. Empty lines that
         ' remain are ignored because they hold no "=".
@@ -285,14 +285,14 @@ Public Class IniFile
 
     End Function
     ''' <summary>
-    ''' The rewrite uses ASCII, so any non-ASCII character in the file becomes "?".
+    ''' The rewrite uses the system code page, the same one the profile API uses.
     ''' </summary>
     Private Sub CrearSeccionMain()
         Dim cad As String
 
-        cad = My.Computer.FileSystem.ReadAllText(strFilename)
+        cad = My.Computer.FileSystem.ReadAllText(strFilename, System.Text.Encoding.Default)
         cad = "[Main]" & vbCrLf & cad
-        My.Computer.FileSystem.WriteAllText(strFilename, cad, False, System.Text.Encoding.ASCII)
+        My.Computer.FileSystem.WriteAllText(strFilename, cad, False, System.Text.Encoding.Default)
     End Sub
     ''' <summary>
     ''' Every digit is removed wherever it appears, so "LIN12" gives "LIN". A grid whose Tag
