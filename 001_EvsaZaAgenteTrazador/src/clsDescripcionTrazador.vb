@@ -49,6 +49,11 @@ Public Class clsDescripcionTrazador
 
         End If
 
+        If textboxtext.Length > 0 And modelotr = "" And serialnumber.Length > 0 Then
+            descripcion_todatextos = textboxtext & "_" & serialnumber
+
+        End If
+
 
         'Definir longitud de la descripcion del trazador de 14 caracteres de largo.
         'si la longitud es menor solo dejo ese.
