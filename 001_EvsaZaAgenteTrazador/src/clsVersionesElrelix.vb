@@ -161,6 +161,7 @@ Public Class clsVersionesElrelix
 
         Catch ex As Exception 'Cualquier error
             sMensajeError = ex.Message & "." & vbCrLf & UrlVersion
+            ComprovarCambioVersion = -1
         End Try
 
     End Function
@@ -280,7 +281,7 @@ Public Class clsVersionesElrelix
                     UtilidadesTrazador.EliminaAccesosDirectos()
 
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
             Catch ex As Exception
