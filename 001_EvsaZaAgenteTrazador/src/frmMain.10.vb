@@ -71,7 +71,7 @@ Partial Public Class frmMain
                   ' sCadenaRecibida is local and starts empty on every call, so this only sees
                   ' text added from the current chunk. The byte after an F or P is wrapped in
                   ' asterisks and counts as a header byte.
-                  If sCadenaRecibida.EndsWith("F") Or sCadenaRecibida.EndsWith("P") Then
+                  If sCadenaRecibida.EndsWith("F") Or sCadenaRecibida.EndsWith("P") Or (sCadenaRecibida = "" AndAlso DatosCabecera = 0 AndAlso ((DatosTrazador & "").EndsWith("F") Or (DatosTrazador & "").EndsWith("P"))) Then
                       DatosCabecera += 1
                       sCadenaRecibida += "*" & Chr(byteCadenaRecibida(intIndex)) & "*"
                   Else
@@ -117,7 +117,11 @@ Partial Public Class frmMain
                       Decompresion = False
                       NumeroPuntos = 0
                       OtroOJO = True
-                      sCadenaRecibida = Mid(sCadenaRecibida, 1, sCadenaRecibida.Length - 1) & "*"
+                      If sCadenaRecibida = "" Then
+                          DatosTrazador = Mid(DatosTrazador, 1, DatosTrazador.Length - 1) & "*"
+                      Else
+                          sCadenaRecibida = Mid(sCadenaRecibida, 1, sCadenaRecibida.Length - 1) & "*"
+                      End If
                   Else
                       BytesLeidos.Add(byteCadenaRecibida(intIndex))
 
@@ -194,7 +198,7 @@ Partial Public Class frmMain
 
               If Not (Decompresion) Then
                   BytesLeidos.Add(byteCadenaRecibida(intIndex))
-                  If sCadenaRecibida.EndsWith("F") Or sCadenaRecibida.EndsWith("P") Then
+                  If sCadenaRecibida.EndsWith("F") Or sCadenaRecibida.EndsWith("P") Or (sCadenaRecibida = "" AndAlso DatosCabecera = 0 AndAlso ((DatosTrazador & "").EndsWith("F") Or (DatosTrazador & "").EndsWith("P"))) Then
                       DatosCabecera += 1
                       sCadenaRecibida += "*" & Chr(byteCadenaRecibida(intIndex)) & "*"
                   Else
@@ -228,7 +232,11 @@ Partial Public Class frmMain
                       Decompresion = False
                       NumeroPuntos = 0
                       OtroOJO = True
-                      sCadenaRecibida = Mid(sCadenaRecibida, 1, sCadenaRecibida.Length - 1) & "*"
+                      If sCadenaRecibida = "" Then
+                          DatosTrazador = Mid(DatosTrazador, 1, DatosTrazador.Length - 1) & "*"
+                      Else
+                          sCadenaRecibida = Mid(sCadenaRecibida, 1, sCadenaRecibida.Length - 1) & "*"
+                      End If
                   Else
                       BytesLeidos.Add(byteCadenaRecibida(intIndex))
 
@@ -549,10 +557,13 @@ Partial Public Class frmMain
           Dim dAnguloPlumaResultado As Double = 0.6
           Dim dAnguloEspecifico As Double = 0
           For i As Integer = 1 To 599 Step 1
-              grf.DrawLine(Pluma2, CType(Val(aCadenaResultados(i - 1) * Math.Cos(dAnguloEspecifico / 360 * 2 * Math.PI)) / 1, Integer), CType(Val(aCadenaResultados(i - 1) * Math.Sin(dAnguloEspecifico / 360 * 2 * Math.PI)) / 1, Integer), CType(Val(aCadenaResultados(i) * Math.Cos(dAnguloEspecifico / 360 * 2 * Math.PI)) / 1, Integer), CType(Val(aCadenaResultados(i) * Math.Sin(dAnguloEspecifico / 360 * 2 * Math.PI)) / 1, Integer))
+              grf.DrawLine(Pluma2, CType(Val(aCadenaResultados(i - 1) * Math.Cos(dAnguloEspecifico / 360 * 2 * Math.PI)) / 1, Integer), CType(Val(aCadenaResultados(i - 1) * Math.Sin(dAnguloEspecifico / 360 * 2 * Math.PI)) / 1, Integer), CType(Val(aCadenaResultados(i) * Math.Cos((dAnguloEspecifico + dAnguloPlumaResultado) / 360 * 2 * Math.PI)) / 1, Integer), CType(Val(aCadenaResultados(i) * Math.Sin((dAnguloEspecifico + dAnguloPlumaResultado) / 360 * 2 * Math.PI)) / 1, Integer))
+              dAnguloEspecifico += dAnguloPlumaResultado
           Next
           Exit For
       Next
+      grf.Dispose()
+      Pluma2.Dispose()
   End Sub
 
   ''' <summary>
