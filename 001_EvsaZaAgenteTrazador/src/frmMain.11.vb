@@ -17,6 +17,7 @@ Partial Public Class frmMain
         Try
             '--Cerrar anteriores conexiones
             Utilidades.UtilidadesTrazador.CerrarHost(mncEstado.Text.Trim(), My.Resources.Strings.agente_inactivo.ToUpper)
+            If cbxActivarOMATCPIP.Checked Then IniciarEscuchaOMATCPIP()
 
             Try
                 Utilidades.UtilidadesTrazador.AbrirHost(mncEstado.Text.Trim(), My.Resources.Strings.agente_activo.ToUpper, NombrePC, IP, NumeroPuerto)
@@ -24,9 +25,10 @@ Partial Public Class frmMain
                 ' A host that failed to open is closed again so it is not left half open.
                 Utilidades.UtilidadesTrazador.CerrarHost(mncEstado.Text.Trim(), My.Resources.Strings.agente_inactivo.ToUpper)
                 NotifyIcon1.Icon = New System.Drawing.Icon(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("EvsaZa.AgenteTrazador.indonet9_disabled.ico"))
+                MsgBox(exHost.Message.Trim, MsgBoxStyle.Critical, Me.Text.Trim)
+                Exit Sub
             End Try
 
-            If cbxActivarOMATCPIP.Checked Then IniciarEscuchaOMATCPIP()
             '--
             lblServicio.Text = Mid(lblServicio.Text.Trim, 1, lblServicio.Text.Trim.IndexOf(":") + 1) & " " & NombrePC
             lblIP.Text = " " & IP.Trim
@@ -133,16 +135,18 @@ Partial Public Class frmMain
         Dim Lecturas As Generic.List(Of EvsaZa.ClassLibraryIndonet.EntidadesIndonet.clsLecturasTrazador)
         Dim URL As String
         Dim numOrdenCalibracion As Long
+        Dim conectada As Boolean = False
 
         Try
             Lecturas = New Generic.List(Of EvsaZa.ClassLibraryIndonet.EntidadesIndonet.clsLecturasTrazador)
 
             '--** Conexión base de datos  ***
             Utilidades.UtilidadesTrazador.BBDD.Conectar()
+            conectada = True
             ' The order sends the computed points of the first two readings returned here
-            ' (Item(0) and Item(1)). Only an empty list is stopped before the call.
+            ' (Item(0) and Item(1)). A list with fewer than two readings is stopped before the call.
             Utilidades.UtilidadesTrazador.BBDD.RecuperarLecturas(Lecturas, True, "")
-            If Lecturas.Count <= 0 Then
+            If Lecturas.Count <= 1 Then
                 MsgBox(My.Resources.Strings.ninguna_lectura_orden_calibracion, MsgBoxStyle.Information, Me.Text.Trim)
                 Exit Sub
             End If
@@ -186,12 +190,17 @@ Partial Public Class frmMain
             '--Borramos lecturas ya enviadas
             Utilidades.UtilidadesTrazador.BBDD.EjecutarComando("DELETE FROM LECTURAS  WHERE ID_JOB='" & Replace(Lecturas.Item(0).ID_JOB, "'", "''") & "'")
             Utilidades.UtilidadesTrazador.BBDD.Cerrar()
+            conectada = False
 
             ' The displayed count is refreshed after the delete.
             ActualizarNumeroLecturas()
         Catch ex As Exception
             Utilidades.LogAgenteTrazador.EscribirEventLog(ex.ToString, "ENVIO DATOS CALIBRACIÓN")
             Throw ex
+        Finally
+            If conectada Then
+                Utilidades.UtilidadesTrazador.BBDD.Cerrar()
+            End If
         End Try
     End Sub
 
