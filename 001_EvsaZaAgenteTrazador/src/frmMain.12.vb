@@ -79,6 +79,8 @@ Partial Public Class frmMain
                 End If
 
             Catch ex As Exception
+                LogAgenteTrazador.EscribirEventLog(ex.ToString, "GUARDAR CONFIGURACIÓN")
+                MsgBox(ex.Message.Trim, MsgBoxStyle.Critical, Me.Text.Trim)
 
                 'CARGAMOS EL NOMBRE DEL PUERTO SERIE AL DESPLEGABLE
                 cmbPuertoSerie.SelectedItem = NombrePuerto
@@ -96,7 +98,12 @@ Partial Public Class frmMain
                 cmbStopbits.SelectedValue = Val(BitsDeStop)
 
                 'BUSCAMOS MODELO DE TRAZADOR MANUALMENTE PORQUE YA NO ES LA PRIMERA FILA
-                cmbTrazador.SelectedText = Trazador
+                For i As Integer = 0 To cmbTrazador.Items.Count - 1
+                    If cmbTrazador.Items(i)(1).ToString.Trim = Trazador Then
+                        cmbTrazador.SelectedIndex = i
+                        Exit For
+                    End If
+                Next
 
                 'BUSCAMOS PROTOCOLO
                 CambioProtocolo(Protocolo)
@@ -298,7 +305,7 @@ Partial Public Class frmMain
 
             'OPCIONES
             'LLAMO A LA PRIMERA CARACTERISTICA (LA DE IDIOMA) Y ANIADO EL TAB DE OPCIONE NUEVAS SI LAS NECESITA
-            If (Agente_TRAZADOR.modelo.ToUpper = "OMA GENERICO") Then
+            If (If(NuevoTrz, Agente_TRAZADOR).modelo.ToUpper = "OMA GENERICO") Then
                 cbxVerOpciones.Checked = True
 
                 ' The options tab is added only once, and its options are loaded only at that
@@ -458,6 +465,8 @@ Partial Public Class frmMain
                 End If
 
             Catch ex As Exception
+                LogAgenteTrazador.EscribirEventLog(ex.ToString, "GUARDAR CALIBRACIÓN")
+                MsgBox(ex.Message.Trim, MsgBoxStyle.Critical, Me.Text.Trim)
                 txtCodigoClienteWS.Text = UsuarioWS
                 txtPasswordWS.Text = PasswordWS
                 txtPersonaContactoWS.Text = ClienteWS
