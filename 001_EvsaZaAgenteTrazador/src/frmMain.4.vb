@@ -125,7 +125,7 @@ Partial Public Class frmMain
             ' service call.
             Utilidades.LogAgenteTrazador.EscribirEventLog(ex.ToString, "frmMain.Load, Modificar tabla config->DIF_PERIMETRO")
         Finally
-            rs.Close()
+            If rs IsNot Nothing Then rs.Close()
             ' Reader and connection are both closed before the web service is called, so no
             ' database connection is held open during the network wait.
             UtilidadesTrazador.BBDD.Cerrar()
