@@ -69,7 +69,10 @@ Partial Public Class frmMain
             UtilidadesTrazador.AvisoPuerto("EstadoMenu", "", True, False)
 
         Catch ex As Exception
-
+            LogAgenteTrazador.EscribirEventLog(ex.ToString, "Exception: REINICIO DEL PUERTO")
+            Button3.Enabled = Not PuertoSerie.IsOpen
+            btnCerrarPuerto.Enabled = PuertoSerie.IsOpen
+            MsgBox(ex.Message.Trim, MsgBoxStyle.Critical, Text.Trim)
         Finally
             Cursor = Cursors.Default
         End Try
@@ -223,7 +226,7 @@ Partial Public Class frmMain
 
                     ' sTemporal keeps text from earlier events; a buffer that is exactly one NUL
                     ' character is discarded here instead of being processed.
-                    If Not (sTemporal.Length = 1 And Asc(sTemporal.Substring(0, 1)) = 0) Then
+                    If Not (sTemporal.Length = 1 AndAlso Asc(sTemporal.Substring(0, 1)) = 0) Then
                         TrataDatos(FormatoRepresentacionDatos, Nothing)
                         Thread.Sleep(50)
                     Else
