@@ -160,6 +160,7 @@ Partial Public Class frmMain
         Dim j As Integer
         Dim bytesRecibidos As Byte()
         Dim Datos1 As String = ""
+        Dim Previo As String = Strings.Right(DatosTrazador, 3)
 
         Try
 
@@ -176,8 +177,10 @@ Partial Public Class frmMain
                     BytesLeidos.Add(bytesRecibidos(i))
                     Datos1 = Datos1 & Chr(bytesRecibidos(i))
                     ' A CR or LF followed by "R=", "A=", "Z=" or "ZA=" opens a compressed block.
-                    ' Its first two bytes are an absolute value.
-                    If Datos1.EndsWith(Chr(10) & "R=") Or Datos1.EndsWith(Chr(13) & "R=") Or Datos1.EndsWith(Chr(10) & "A=") Or Datos1.EndsWith(Chr(13) & "A=") Or Datos1.EndsWith(Chr(10) & "Z=") Or Datos1.EndsWith(Chr(13) & "Z=") Or Datos1.EndsWith(Chr(10) & "ZA=") Or Datos1.EndsWith(Chr(13) & "ZA=") Then
+                    ' Its first two bytes are an absolute value. The tag may begin in the
+                    ' previous read, whose text ends DatosTrazador.
+                    Dim Cola As String = Previo & Datos1
+                    If Cola.EndsWith(Chr(10) & "R=") Or Cola.EndsWith(Chr(13) & "R=") Or Cola.EndsWith(Chr(10) & "A=") Or Cola.EndsWith(Chr(13) & "A=") Or Cola.EndsWith(Chr(10) & "Z=") Or Cola.EndsWith(Chr(13) & "Z=") Or Cola.EndsWith(Chr(10) & "ZA=") Or Cola.EndsWith(Chr(13) & "ZA=") Then
                         Decompresion = True
                         EsValorAbsoluto = True
                         ByteAbsoluto = 1
@@ -229,7 +232,12 @@ Partial Public Class frmMain
                             If Chr(bytesRecibidos(j)) = Chr(13) Then
                                 ' CR ends the block. It replaces the trailing ";" so the last
                                 ' point is not followed by an empty field.
-                                Datos1 = Mid(Datos1, 1, Datos1.Length - 1) & Chr(bytesRecibidos(j))
+                                If Datos1.Length > 0 Then
+                                    Datos1 = Mid(Datos1, 1, Datos1.Length - 1) & Chr(bytesRecibidos(j))
+                                Else
+                                    If DatosTrazador IsNot Nothing AndAlso DatosTrazador.EndsWith(";") Then DatosTrazador = DatosTrazador.Substring(0, DatosTrazador.Length - 1)
+                                    Datos1 = Chr(bytesRecibidos(j))
+                                End If
                                 Decompresion = False
                                 Exit For
                             Else
@@ -348,7 +356,7 @@ Partial Public Class frmMain
 
             ' A buffer holding only ACK (6) also triggers processing. Any other content is kept
             ' and extended by the next event.
-            If byteTemporal.Length = 1 And Chr(byteTemporal(0)) = Chr(6) Then
+            If Not bNuevaTransmision AndAlso byteTemporal.Length = 1 And Chr(byteTemporal(0)) = Chr(6) Then
 
                 Call LecturaBytes_NIDEK_Nuevo(byteTemporal)
                 Call TrataDatosNidekSTDBasico()
