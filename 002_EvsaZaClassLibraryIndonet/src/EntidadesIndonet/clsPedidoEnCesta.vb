@@ -137,8 +137,9 @@ Public Class clsPedidoEnCesta
         Set(value As Boolean)
             _EnCalculo = value
             ' 2018-02-23 Hasta que acabe de calcular no dejamos cambiar el servicio
-            _verCheckBoxSERVICIO = Not _EnCalculo
+            _verCheckBoxSERVICIO = Not _EnCalculo AndAlso Not _enviadoEnPaso2
             OnPropertyChanged("EnCalculo")
+            OnPropertyChanged("verCheckBoxSERVICIO")
         End Set
         Get
             Return _EnCalculo
@@ -190,10 +191,10 @@ Public Class clsPedidoEnCesta
     Public Property enviadoEnPaso2 As Boolean
         Set(value As Boolean)
             _enviadoEnPaso2 = value
-            ' Only ever hides the checkbox; setting False leaves it as it was. No
-            ' verCheckBoxSERVICIO notice is raised here either.
+            ' Only ever hides the checkbox; setting False leaves it as it was.
             If _enviadoEnPaso2 Then
                 _verCheckBoxSERVICIO = False
+                OnPropertyChanged("verCheckBoxSERVICIO")
             End If
             OnPropertyChanged("enviadoEnPaso2")
         End Set
