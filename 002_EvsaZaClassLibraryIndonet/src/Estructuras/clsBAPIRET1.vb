@@ -36,19 +36,16 @@ Public Class clsBAPIRET1
     End Property
 
     ''' <summary>
-    ''' Stored as Single but exposed as String, so values go through implicit conversion in both
-    ''' directions.
+    ''' Stored and exposed as String, so the value is kept exactly as received.
     ''' </summary>
-    Private _NUMBER As System.Single
+    Private _NUMBER As String
     Public Property NUMBER As String
         Get
             Return _NUMBER
         End Get
         Set(ByVal value As String)
-            ' Nothing becomes 0, and an empty or non-numeric string throws InvalidCastException.
-            ' Leading zeros are lost on the round trip: "001" reads back as "1". Whole numbers
-            ' above 16777216 may not be kept exactly.
-            _NUMBER = CType(value, Single)
+            ' The text is kept as given, leading zeros and empty values included.
+            _NUMBER = value
         End Set
     End Property
 
