@@ -47,6 +47,7 @@ Public Class clsZES_DEST_MCIA2
 
     Public Sub Destinatario_INIT()
         CLIENTE = ""
+        DESTIN = ""
         NOMBRE = ""
         CIUDAD = ""
     End Sub
