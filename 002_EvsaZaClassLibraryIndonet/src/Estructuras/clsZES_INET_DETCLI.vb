@@ -303,12 +303,12 @@ Public Class clsZES_INET_DETCLI
             End If
 
             If Not String.IsNullOrEmpty(compare) Then
-                ' CDbl parses with the current culture, so '.' is first replaced by that culture's
+                ' CDbl parses with the current culture, so '.' and ',' are first replaced by that culture's
                 ' currency decimal separator. Example: in a culture using ',', "1.4" becomes "1,4"
                 ' and "1.5" becomes "1,5"; since 1.4 < 1.5, the below-recommended message is
                 ' returned.
-                compare = compare.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
-                value = value.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
+                compare = compare.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator).Replace(",", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
+                value = value.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator).Replace(",", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
                 ' Equal values pass. Only a value strictly smaller than the minimum is rejected.
                 If CDbl(value) < CDbl(compare) Then
                     Return My.Resources.Literales.espesor_inferior_al_recomendado
