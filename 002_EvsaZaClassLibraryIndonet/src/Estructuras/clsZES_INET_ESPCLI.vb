@@ -129,8 +129,8 @@ Public Class clsZES_INET_ESPCLI
             If Not String.IsNullOrEmpty(compare) Then
                 ' Example: in a culture using ',', "0.4" against "0.5" parses as 0.4 < 0.5 and
                 ' fails.
-                compare = compare.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
-                value = value.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
+                compare = compare.Replace(",", ".").Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
+                value = value.Replace(",", ".").Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
                 If CDbl(value) < CDbl(compare) Then
                     Return My.Resources.Literales.espesor_inferior_al_recomendado
                 End If
