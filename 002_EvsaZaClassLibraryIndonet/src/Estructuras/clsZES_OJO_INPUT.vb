@@ -1178,7 +1178,7 @@ Namespace Estructuras
             Get
                 ' Checks the same four names that the indexer validates.
                 For Each Nombre As String In ValidatedProperties
-                    If GetValidationError(Nombre) IsNot Nothing Then
+                    If Not String.IsNullOrEmpty(GetValidationError(Nombre)) Then
                         Return False
                     End If
                 Next Nombre
@@ -1235,7 +1235,7 @@ Namespace Estructuras
                 ' Mod 0.25 gives 0 and passes, while "2.80" leaves 0.05 and is rejected. Negative
                 ' values such as "-1.25" also leave zero. A digit run longer than Decimal can hold
                 ' makes Decimal.Parse throw OverflowException.
-                If Convert.ToDouble(Decimal.Parse(value.Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))) Mod 0.25 <> 0 Then
+                If Convert.ToDouble(Decimal.Parse(value.Replace(",", ".").Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))) Mod 0.25 <> 0 Then
                     Return My.Resources.Literales.no_es_multiplo_de & " 0.25"
                 End If
             End If
@@ -1255,7 +1255,7 @@ Namespace Estructuras
             End If
 
             If Not String.IsNullOrEmpty(value) Then
-                If Convert.ToDouble(Decimal.Parse(value.Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))) Mod 0.25 <> 0 Then
+                If Convert.ToDouble(Decimal.Parse(value.Replace(",", ".").Replace(".", Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))) Mod 0.25 <> 0 Then
                     Return My.Resources.Literales.no_es_multiplo_de & " 0.25"
                 End If
             End If
@@ -1267,9 +1267,14 @@ Namespace Estructuras
 
             Dim ValidationError As String = ""
 
-            ' Only an upper bound of 180 is checked. Text that Integer.Parse cannot read, such as
-            ' "90.5" or "abc", throws FormatException instead of returning a message.
-            If Not String.IsNullOrEmpty(value) AndAlso (Integer.Parse(value) > 180) Then
+            ' Only an upper bound of 180 is checked. Text that Integer.TryParse cannot read, such as
+            ' "90.5" or "abc", is reported as not well formed.
+            Dim Eje As Integer
+            If Not String.IsNullOrEmpty(value) AndAlso Not Integer.TryParse(value, Eje) Then
+                Return My.Resources.Literales.no_esta_bien_formado
+            End If
+
+            If Not String.IsNullOrEmpty(value) AndAlso (Eje > 180) Then
                 Return My.Resources.Literales.el_valor_maximo_es & " 180"
             End If
 
