@@ -37,8 +37,9 @@ Public Class clsRegistry
     Public Function getValor() As String
         Dim sEncryptedPassword As String = ""
         Try
-            Dim colKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(mKeyPath, False)
-            sEncryptedPassword = CStr(colKey.GetValue(mNombreKey))
+            Using colKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(mKeyPath, False)
+                sEncryptedPassword = CStr(colKey.GetValue(mNombreKey))
+            End Using
 
         Catch e As Exception
 
@@ -58,8 +59,9 @@ Public Class clsRegistry
 
     Private Sub CreaParNombreValor(ByVal keypath As String, ByVal nombre As String, ByVal valor As String)
         Try
-            Dim colKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(keypath, True)
-            colKey.SetValue(nombre, valor, Microsoft.Win32.RegistryValueKind.String)
+            Using colKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(keypath, True)
+                colKey.SetValue(nombre, valor, Microsoft.Win32.RegistryValueKind.String)
+            End Using
 
         Catch ex As Exception
 
