@@ -63,9 +63,8 @@ Public Class clsSesionRSA
             ' Reverses GetTXTBinData. Val reads each part as a number, and CByte throws for values
             ' above 255, which falls into the catch.
             Dim tmp() As String = Split(Datos, ";")
-            ' The upper bound is tmp.Length, so the array has one more element than there are
-            ' parts, and that last element stays 0.
-            Dim PlainData(tmp.Length) As Byte
+            ' The upper bound is tmp.Length - 1, so the array has one element per part.
+            Dim PlainData(tmp.Length - 1) As Byte
             For indice = 0 To tmp.Length - 1
                 PlainData(indice) = CByte(Val(tmp(indice)))
             Next
@@ -222,7 +221,7 @@ Public Class clsSesionRSA
         Try
             ' Encrypt the data.
             encryptedData = RSAalg.Encrypt(PlainData, False)
-            Return ASCIIEncoding.ASCII.GetString(encryptedData)
+            Return GetTXTBinData(encryptedData)
 
         Catch ERR1 As CryptographicException
             Dim msgexc As String
@@ -252,7 +251,7 @@ Public Class clsSesionRSA
 
         Dim plainData() As Byte
         Try
-            Dim encrypted() As Byte = ASCIIEncoding.ASCII.GetBytes(Datos, 0, Datos.Length)
+            Dim encrypted() As Byte = GetBinTXTData(Datos)
 
             ' Decrypt the data.
             plainData = RSAalg.Decrypt(encrypted, False)
@@ -337,12 +336,13 @@ Public Class clsSesionRSA
             Console.WriteLine("Encrypted Data: {0}", encryptedData.ToString)
 
 
-            ' Clear releases the session key, so a session method must run again before RSAalg is
-            ' used.
+            ' Clear releases the session key, which is reloaded below from the exported XML.
             RSAalg.Clear()
 
             ' Create a new CspParameters object to specify a key container.
             Dim cspParams As New CspParameters With {.Flags = CspProviderFlags.UseMachineKeyStore}
+            RSAalg = New RSACryptoServiceProvider(2048, cspParams)
+            RSAalg.FromXmlString(clavePrivada)
             Dim RSAalg2 As New RSACryptoServiceProvider(2048, cspParams)
 
             ' Decryption works only because the private key was exported as XML before Clear.
@@ -350,9 +350,10 @@ Public Class clsSesionRSA
             decryptedData = RSAalg2.Decrypt(encryptedData, False)
 
             Console.WriteLine("Decrypted plaintext: {0}", decryptedData.ToString)
+            RSAalg2.Clear()
 
 
-            pwd = encryptedData.ToString
+            pwd = GetTXTBinData(encryptedData)
 
         Catch ERR1 As CryptographicException
             pwd = ""
