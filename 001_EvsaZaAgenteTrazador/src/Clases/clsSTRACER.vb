@@ -358,10 +358,10 @@ Namespace Clases
                                 Dim NumPuntosFMT As Integer = arrayOjo(1)
 
                                 ' Sección para controlar cuando solo se hace una lectura de ZFMT.
-                                If arrayOjo.Length = 5 Then
+                                If arrayOjo.Length >= 4 Then
 
-                                    ' Unlike TRCFMT, the fourth field is used only when there are
-                                    ' exactly five fields.
+                                    ' As in TRCFMT, the fourth field is used when there are four
+                                    ' or more fields.
                                     Ojo = arrayOjo(3).ToString.Trim.ToUpper
 
                                 Else
@@ -369,11 +369,11 @@ Namespace Clases
                                     Ojo = arrayOjo(2).ToString.Trim.ToUpper
 
                                 End If
+                                If Ojo = "B" Then Ojo = "R"
 
-                                ' Unlike TRCFMT, "B" is not folded into "R" here, so it goes to
-                                ' LecturaBox. When neither eye has pending points, nothing is
-                                ' stored. Otherwise only this eye's pending reading is closed, and
-                                ' the other keeps accumulating.
+                                ' As in TRCFMT, "B" is folded into "R". When neither eye has
+                                ' pending points, nothing is stored. Otherwise only this eye's
+                                ' pending reading is closed, and the other keeps accumulating.
                                 If String.IsNullOrEmpty(LecturaCirc.PUNTOS_ORIGINALES) And String.IsNullOrEmpty(LecturaBox.PUNTOS_ORIGINALES) Then
                                     ' Control de primero de altura si no hay radios.
                                     If Ojo = "R" Then
@@ -705,8 +705,11 @@ Namespace Clases
 
             Catch ex As Exception
 
-                ' Unlike a CRC mismatch, readings already appended in this call stay in the list.
+                ' As on a CRC mismatch, the readings appended in this call are removed.
                 Resultado = "<NAK>"
+                For i As Integer = (LecturasTrazador.Count - 1) To iNumPuntos Step -1
+                    LecturasTrazador.RemoveAt(i)
+                Next
 
             Finally
 
