@@ -597,9 +597,12 @@ Namespace Clases
 
             Catch ex As Exception
                 ' Any exception while parsing ends here: a missing <STOP>, a field without '=', a
-                ' non-numeric count or CRC, or a tag not in PROTOCOLO.DATOS. Readings this call
-                ' already added to LecturasTrazador are not removed on this path.
+                ' non-numeric count or CRC, or a tag not in PROTOCOLO.DATOS. As on a CRC mismatch,
+                ' the readings this call added to LecturasTrazador are removed.
                 getDatos_TRAZADOR = "<NAK>"
+                For i As Integer = (LecturasTrazador.Count - 1) To iPosIni Step -1
+                    LecturasTrazador.RemoveAt(i)
+                Next
             Finally
                 LecturaOjo = Nothing
                 LecturaOjoZ = Nothing
