@@ -301,11 +301,11 @@ Namespace Estructuras
 
 
                 If Not String.IsNullOrEmpty(compare) Then
-                    ' Both strings have '.' swapped for the current culture's separator so CDbl
+                    ' Both strings have ',' and '.' swapped for the current culture's separator so CDbl
                     ' reads them in that culture. For example, under a comma culture "2.2" becomes
                     ' "2,2" = 2.2, and a value of "2,0" is below it.
-                    compare = compare.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
-                    value = value.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
+                    compare = compare.Replace(",", ".").Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
+                    value = value.Replace(",", ".").Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
 
                     ' Equal values pass; only a strictly smaller value is rejected.
                     If CDbl(value) < CDbl(compare) Then
