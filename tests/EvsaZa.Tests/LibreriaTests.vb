@@ -11,6 +11,10 @@ Public Class LibreriaTests
         ojo.EJE = "90"
         Assert.Equal("", ojo.Item("ESFERA"))
         Assert.Equal("", ojo.Item("EJE"))
+        Assert.True(ojo.IsValid)
+        ojo.EJE = "90.5"
+        Assert.Equal("no está bien formado", ojo.Item("EJE"))
+        Assert.False(ojo.IsValid)
         ojo.ESFERA = "1.2.3"
         Assert.Equal("no está bien formado", ojo.Item("ESFERA"))
         ojo.ESFERA = "2.80"
@@ -28,6 +32,18 @@ Public Class LibreriaTests
         Assert.Equal("espesor inferior al recomendado", esp("ESP_BORDE"))
         esp.ESP_BORDE = "x"
         Assert.Equal("no está bien formado", esp("ESP_BORDE"))
+
+        ' A decimal comma where the culture's separator is the point.
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            esp.ESP_BORDE = "0,4"
+            Assert.Equal("espesor inferior al recomendado", esp("ESP_BORDE"))
+            Dim ojo As New clsZES_OJO_INPUT() With {.ESFERA = "2,80"}
+            Assert.Equal("no es múltiplo de 0.25", ojo.Item("ESFERA"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
     End Sub
 
     <Fact>
@@ -46,6 +62,9 @@ Public Class LibreriaTests
         Dim cifrado = sesion.Cifrar(Encoding.ASCII.GetBytes("trazador 42"))
         Assert.NotEqual(Encoding.ASCII.GetBytes("trazador 42"), cifrado)
         Assert.Equal("trazador 42", sesion.DesCifrarToSTR(cifrado))
+        Assert.Equal("trazador 42", sesion.DesCifrar(sesion.Cifrar("trazador 42")))
+        Assert.Equal("1234567890123456789012345678901234567890", sesion.DesCifrar(sesion.GetPWDRSA()))
+        Assert.Equal("trazador 42", sesion.DesCifrarToSTR(sesion.Cifrar(Encoding.ASCII.GetBytes("trazador 42"))))
 
         ' The exported key pair, imported in a new session, deciphers the same text.
         Dim otra As New clsSesionRSA()

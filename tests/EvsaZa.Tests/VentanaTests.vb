@@ -165,6 +165,10 @@ Public Class VentanaTests
         Assert.Contains("19200", Agente.EsperaDialogo(desde, Textos.parametros_trazador_escojido))
         Assert.Equal(New Object() {"TESS", 19200L}, AgenteFixture.Consulta("SELECT TRAZADOR, VELOCIDAD FROM CONFIG")(0))
         Assert.DoesNotContain(Agente.Formulario.tbpOpcionesProtocolo, Tabs())
+        ' No leaves the saved settings as they are; the options tab follows the tracer chosen.
+        Agente.Con(Boton(DialogResult.No), Sub() ElegirTrazador("OMA GENERICO"))
+        Assert.Equal("TESS", AgenteFixture.Consulta("SELECT TRAZADOR FROM CONFIG")(0)(0))
+        Assert.Contains(Agente.Formulario.tbpOpcionesProtocolo, Tabs())
         Agente.Con(Boton(DialogResult.Yes), Sub() ElegirTrazador("OMA GENERICO"))
         Assert.Equal(New Object() {"OMA GENERICO", 9600L}, AgenteFixture.Consulta("SELECT TRAZADOR, VELOCIDAD FROM CONFIG")(0))
         Assert.Contains(Agente.Formulario.tbpOpcionesProtocolo, Tabs())
