@@ -21,8 +21,8 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub GuardarConfiguracion()
         Dim Descripcion As String
-        Dim _ESTADO_DFI As String
-        Dim _LOG_DFI As String
+        Dim EstadoDTR As String
+        Dim EstadoRTS As String
         Try
 
             'CERRAMOS HOST
@@ -162,21 +162,21 @@ Partial Public Class frmMain
 
             'ABRIMOS TRAZADOR SI ES OMA GENÉRICO
             If Agente_TRAZADOR.MODELO = "OMA GENERICO" Then
-                ' Both DFI flags are "ON" only for the OMA GENERICO model and empty for every
+                ' The DTR and RTS states are "ON" only for the OMA GENERICO model and empty for every
                 ' other model.
-                _ESTADO_DFI = "ON"
+                EstadoDTR = "ON"
             Else
-                _ESTADO_DFI = ""
+                EstadoDTR = ""
             End If
 
             If Agente_TRAZADOR.MODELO = "OMA GENERICO" Then
-                _LOG_DFI = "ON"
+                EstadoRTS = "ON"
             Else
-                _LOG_DFI = ""
+                EstadoRTS = ""
             End If
 
             'INICIAMOS PUERTO SERIE
-            IniciarPuertoSerie(PuertoSerie, cmbPuertoSerie, NombrePuerto, Velocidad, Paridad, BitsDeDatos, BitsDeStop, Agente_TRAZADOR.MODELO, _ESTADO_DFI, _LOG_DFI)
+            IniciarPuertoSerie(PuertoSerie, cmbPuertoSerie, NombrePuerto, Velocidad, Paridad, BitsDeDatos, BitsDeStop, Agente_TRAZADOR.MODELO, EstadoDTR, EstadoRTS)
 
             'CIERRA ABRE BOTON GUARDAR Y EMPEZAR COMUNICACION
             Button3.Enabled = False

@@ -532,17 +532,17 @@ Partial Public Class frmMain
   Private Sub DibujaForma(ByVal pb As PictureBox, ByVal oLecturasTrazador As ArrayList)
       Dim aCadenaResultados As Array
       Dim grf As Graphics = pb.CreateGraphics
-      Dim Pluma2 As New Pen(Color.Black)
+      Dim Pluma As New Pen(Color.Black)
 
-      Dim intAlto As Integer = pb.Width / 2
-      Dim intAncho As Integer = pb.Height / 2
+      Dim mitadAncho As Integer = pb.Width / 2
+      Dim mitadAlto As Integer = pb.Height / 2
 
       grf.ResetTransform()
-      grf.TranslateTransform(intAlto, intAncho)
+      grf.TranslateTransform(mitadAncho, mitadAlto)
       grf.ScaleTransform(30.0!, 30.0!)
 
-      grf.DrawLine(Pluma2, intAlto * -1, 0, intAlto * 2, 0)
-      grf.DrawLine(Pluma2, 0, intAncho, 0, intAncho * -1)
+      grf.DrawLine(Pluma, mitadAncho * -1, 0, mitadAncho * 2, 0)
+      grf.DrawLine(Pluma, 0, mitadAlto, 0, mitadAlto * -1)
 
       Dim oLecturaTrazador As clsLecturasTrazador
       For Each oLecturaTrazador In oLecturasTrazador
@@ -550,20 +550,20 @@ Partial Public Class frmMain
               Continue For
           End If
 
-          aCadenaResultados = oLecturaTrazador.PUNTOS_CALCULADOS.Split(CType(";", Char))
+          aCadenaResultados = oLecturaTrazador.PUNTOS_CALCULADOS.Split(";"c)
 
-          grf.DrawLine(Pluma2, CType(Val(aCadenaResultados(0)) / 1, Integer), 0, CType(Val(aCadenaResultados(0)) / 1, Integer), 0)
+          grf.DrawLine(Pluma, CType(Val(aCadenaResultados(0)), Integer), 0, CType(Val(aCadenaResultados(0)), Integer), 0)
 
           Dim dAnguloPlumaResultado As Double = 0.6
           Dim dAnguloEspecifico As Double = 0
-          For i As Integer = 1 To 599 Step 1
-              grf.DrawLine(Pluma2, CType(Val(aCadenaResultados(i - 1) * Math.Cos(dAnguloEspecifico / 360 * 2 * Math.PI)) / 1, Integer), CType(Val(aCadenaResultados(i - 1) * Math.Sin(dAnguloEspecifico / 360 * 2 * Math.PI)) / 1, Integer), CType(Val(aCadenaResultados(i) * Math.Cos((dAnguloEspecifico + dAnguloPlumaResultado) / 360 * 2 * Math.PI)) / 1, Integer), CType(Val(aCadenaResultados(i) * Math.Sin((dAnguloEspecifico + dAnguloPlumaResultado) / 360 * 2 * Math.PI)) / 1, Integer))
+          For i As Integer = 1 To 599
+              grf.DrawLine(Pluma, CType(Val(aCadenaResultados(i - 1) * Math.Cos(dAnguloEspecifico / 360 * 2 * Math.PI)), Integer), CType(Val(aCadenaResultados(i - 1) * Math.Sin(dAnguloEspecifico / 360 * 2 * Math.PI)), Integer), CType(Val(aCadenaResultados(i) * Math.Cos((dAnguloEspecifico + dAnguloPlumaResultado) / 360 * 2 * Math.PI)), Integer), CType(Val(aCadenaResultados(i) * Math.Sin((dAnguloEspecifico + dAnguloPlumaResultado) / 360 * 2 * Math.PI)), Integer))
               dAnguloEspecifico += dAnguloPlumaResultado
           Next
           Exit For
       Next
       grf.Dispose()
-      Pluma2.Dispose()
+      Pluma.Dispose()
   End Sub
 
   ''' <summary>
