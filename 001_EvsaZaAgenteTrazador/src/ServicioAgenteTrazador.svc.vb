@@ -42,9 +42,8 @@ Public Class ServicioAgenteTrazador
                 '* =====================================================
 
                 'Devolvemos los datos
-                Dim strLog21 = My.Resources.Strings.peticion_respondida
-                strLog21 = strLog21.Replace("{0}", listLecturas.Count.ToString)
-                LogAgenteTrazador.EscribirEventLog(strLog21, "ServicioAgenteTrazador.getlistLECTURAS")
+                Dim MensajeLog = My.Resources.Strings.peticion_respondida.Replace("{0}", listLecturas.Count.ToString)
+                LogAgenteTrazador.EscribirEventLog(MensajeLog, "ServicioAgenteTrazador.getlistLECTURAS")
             Catch ex As Exception
                 LogAgenteTrazador.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador.getlistLECTURAS (1)")
                 listLecturas.RemoveRange(0, listLecturas.Count)
@@ -71,15 +70,13 @@ Public Class ServicioAgenteTrazador
                 'Obtener los datos
                 oBDD.RecuperarLecturas(listLecturas, False, idjob)
                 'Devolvemos los datos
-                Dim strLog21 As String
+                Dim MensajeLog As String
                 If String.IsNullOrEmpty(idjob) Then
-                    Dim strLog = My.Resources.Strings.peticion_respondida
-                    strLog21 = strLog.Replace("{0}", listLecturas.Count.ToString)
+                    MensajeLog = My.Resources.Strings.peticion_respondida.Replace("{0}", listLecturas.Count.ToString)
                 Else
-                    Dim strLog2 = My.Resources.Strings.peticion_ID_respondida.Replace("{0}", idjob)
-                    strLog21 = strLog2.Replace("{1}", listLecturas.Count.ToString)
+                    MensajeLog = My.Resources.Strings.peticion_ID_respondida.Replace("{0}", idjob).Replace("{1}", listLecturas.Count.ToString)
                 End If
-                LogAgenteTrazador.EscribirEventLog(strLog21, "ServicioAgenteTrazador.ObtenerLectura")
+                LogAgenteTrazador.EscribirEventLog(MensajeLog, "ServicioAgenteTrazador.ObtenerLectura")
             Catch ex As Exception
                 LogAgenteTrazador.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador.ObtenerLectura (1)")
                 listLecturas.RemoveRange(0, listLecturas.Count)
@@ -115,15 +112,13 @@ Public Class ServicioAgenteTrazador
                 End If
 
                 'Devolvemos los datos
-                Dim strLog21 As String
+                Dim MensajeLog As String
                 If String.IsNullOrEmpty(ID_JOB) Then
-                    Dim strLog As String = My.Resources.Strings.peticion_respondida
-                    strLog21 = strLog.Replace("{0}", listLecturas.Count.ToString)
+                    MensajeLog = My.Resources.Strings.peticion_respondida.Replace("{0}", listLecturas.Count.ToString)
                 Else
-                    Dim strLog3 As String = My.Resources.Strings.peticion_ID_respondida.Replace("{0}", ID_JOB)
-                    strLog21 = strLog3.Replace("{1}", listLecturas.Count.ToString)
+                    MensajeLog = My.Resources.Strings.peticion_ID_respondida.Replace("{0}", ID_JOB).Replace("{1}", listLecturas.Count.ToString)
                 End If
-                LogAgenteTrazador.EscribirEventLog(strLog21, "ServicioAgenteTrazador.ObtenerUltimaLectura")
+                LogAgenteTrazador.EscribirEventLog(MensajeLog, "ServicioAgenteTrazador.ObtenerUltimaLectura")
             Catch ex As Exception
                 LogAgenteTrazador.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador.ObtenerUltimaLectura (1)")
                 listLecturas.RemoveRange(0, listLecturas.Count)
@@ -243,15 +238,13 @@ Public Class ServicioAgenteTrazador
                 'Obtener los datos
                 oBDD.RecuperarLecturasCYLARELCenter(listLecturas, "", idjob)
                 'Devolvemos los datos
-                Dim strLog21 As String
+                Dim MensajeLog As String
                 If String.IsNullOrEmpty(idjob) Then
-                    Dim strLog = My.Resources.Strings.peticion_respondida
-                    strLog21 = strLog.Replace("{0}", listLecturas.Count.ToString)
+                    MensajeLog = My.Resources.Strings.peticion_respondida.Replace("{0}", listLecturas.Count.ToString)
                 Else
-                    Dim strLog2 = My.Resources.Strings.peticion_ID_respondida.Replace("{0}", idjob)
-                    strLog21 = strLog2.Replace("{1}", listLecturas.Count.ToString)
+                    MensajeLog = My.Resources.Strings.peticion_ID_respondida.Replace("{0}", idjob).Replace("{1}", listLecturas.Count.ToString)
                 End If
-                LogAgenteTrazador.EscribirEventLog(strLog21, "ServicioAgenteTrazador.ObtenerLecturaCYLARELCenter")
+                LogAgenteTrazador.EscribirEventLog(MensajeLog, "ServicioAgenteTrazador.ObtenerLecturaCYLARELCenter")
             Catch ex As Exception
                 LogAgenteTrazador.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador.ObtenerLecturaCYLARELCenter (1)")
                 listLecturas.RemoveRange(0, listLecturas.Count)
@@ -292,8 +285,8 @@ Public Class ServicioAgenteTrazador
                 '* =====================================================
 
                 'Devolvemos los datos
-                Dim strLog21 = My.Resources.Strings.peticion_respondida.Replace("{0}", listLecturas.Count.ToString)
-                LogAgenteTrazador.EscribirEventLog(strLog21, "ServicioAgenteTrazador.GetListDatosCylarelCenter")
+                Dim MensajeLog = My.Resources.Strings.peticion_respondida.Replace("{0}", listLecturas.Count.ToString)
+                LogAgenteTrazador.EscribirEventLog(MensajeLog, "ServicioAgenteTrazador.GetListDatosCylarelCenter")
             Catch ex As Exception
                 LogAgenteTrazador.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador.GetListDatosCylarelCenter (1)")
                 listLecturas.RemoveRange(0, listLecturas.Count)

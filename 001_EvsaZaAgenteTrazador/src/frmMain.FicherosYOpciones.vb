@@ -212,7 +212,6 @@ Partial Public Class frmMain
         Dim auxRTSState As String = "ON"
         Dim auxDEF As String = ""
 
-        Dim log As clsOMA_Generic
         Dim auxACTIVAROMATCPIP As String = "N"
 
         ' Only the generic OMA model loads these options. The defaults set above ("2" for the
@@ -251,10 +250,6 @@ Partial Public Class frmMain
             cmbDTR.SelectedItem = auxDTRState
             cmbRTS.SelectedItem = auxRTSState
             tbDEFI.Text = auxDEF
-
-            'cargar variables gloables que lee el .dll
-
-            log = New clsOMA_Generic
 
             If auxACTIVAROMATCPIP = "S" Then
                 Me.cbxActivarOMATCPIP.Checked = True

@@ -27,9 +27,7 @@ Public Class clsRegistry
     ''' registry string.
     ''' </summary>
     Public Sub anyadeValor(ByVal value As String)
-        Dim valueEcrypt As String = value
-
-        CreaParNombreValor(mKeyPath, mNombreKey, valueEcrypt)
+        CreaParNombreValor(mKeyPath, mNombreKey, value)
     End Sub
     ''' <summary>
     ''' Returns an empty string when the key cannot be opened.
