@@ -328,11 +328,11 @@ Partial Public Class frmMain
 
         ' MenuStrip entries live in Items, not in Controls, so they are walked as menu items.
         If TypeOf miControl Is MenuStrip Then
-            Dim metroMenu As MenuStrip
+            Dim BarraMenu As MenuStrip
 
-            metroMenu = DirectCast(miControl, MenuStrip)
-            For Each toolN As ToolStripMenuItem In metroMenu.Items
-                CambioIdiomaToolStripMenuItem(toolN, Resources, infoCultura)
+            BarraMenu = DirectCast(miControl, MenuStrip)
+            For Each SubItem As ToolStripMenuItem In BarraMenu.Items
+                CambioIdiomaToolStripMenuItem(SubItem, Resources, infoCultura)
             Next
         Else
             ' lblProtocolo keeps its text. The exclusion applies only where it is found inside
@@ -349,16 +349,16 @@ Partial Public Class frmMain
     Private Sub CambioIdiomaToolStripMenuItem(ByVal item As ToolStripItem, _
                                               ByRef Resources As ComponentModel.ComponentResourceManager, _
                                               ByVal infoCultura As Globalization.CultureInfo)
-        Dim tmp As ToolStripMenuItem
+        Dim ItemMenu As ToolStripMenuItem
 
         ' Each item is translated before its drop-down children, recursively, so submenus at
         ' any depth are covered.
         Resources.ApplyResources(item, item.Name, infoCultura)
 
         If TypeOf item Is ToolStripMenuItem Then
-            tmp = DirectCast(item, ToolStripMenuItem)
-            For Each toolN As ToolStripItem In tmp.DropDownItems
-                CambioIdiomaToolStripMenuItem(toolN, Resources, infoCultura)
+            ItemMenu = DirectCast(item, ToolStripMenuItem)
+            For Each SubItem As ToolStripItem In ItemMenu.DropDownItems
+                CambioIdiomaToolStripMenuItem(SubItem, Resources, infoCultura)
             Next
         End If
     End Sub
@@ -369,8 +369,8 @@ Partial Public Class frmMain
         ' touched, and separators are skipped.
         For Each item As Object In mncMain.Items
             If TypeOf item Is ToolStripMenuItem Then
-                For Each toolN As ToolStripItem In item.DropDownItems
-                    CambioIdiomaToolStripMenuItem(toolN, Resources, infoCultura)
+                For Each SubItem As ToolStripItem In item.DropDownItems
+                    CambioIdiomaToolStripMenuItem(SubItem, Resources, infoCultura)
                 Next
 
                 Resources.ApplyResources(item, item.Name, infoCultura)

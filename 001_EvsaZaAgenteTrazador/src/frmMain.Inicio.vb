@@ -46,19 +46,19 @@ Partial Public Class frmMain
         cmbParidad.SelectedItem = (Paridad)
 
 
-        Dim dtTableaux As DataTable
+        Dim dtDesplegable As DataTable
 
-        dtTableaux = UtilidadesTrazador.SetDataTableParaDesplegable()
+        dtDesplegable = UtilidadesTrazador.SetDataTableParaDesplegable()
 
-        UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, CDbl(StopBits.None).ToString.Trim, 0)
-        UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, CDbl(StopBits.One).ToString.Trim, CDbl(StopBits.One))
+        UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, CDbl(StopBits.None).ToString.Trim, 0)
+        UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, CDbl(StopBits.One).ToString.Trim, CDbl(StopBits.One))
         ' The second argument is the stored value and the third the shown text, as with cmbIdioma
         ' and cmbTrazador. The value is the StopBits enum number (OnePointFive is 3), and the text
         ' is the real count, so 3 / 2 shows 1.5.
-        UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, CDbl(StopBits.OnePointFive).ToString.Trim, CDbl(StopBits.OnePointFive) / 2)
-        UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, CDbl(StopBits.Two).ToString.Trim, CDbl(StopBits.Two))
+        UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, CDbl(StopBits.OnePointFive).ToString.Trim, CDbl(StopBits.OnePointFive) / 2)
+        UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, CDbl(StopBits.Two).ToString.Trim, CDbl(StopBits.Two))
 
-        UtilidadesTrazador.SetDesplegable(cmbStopbits, dtTableaux)
+        UtilidadesTrazador.SetDesplegable(cmbStopbits, dtDesplegable)
         ' The selection is by value, so the stored BitsDeStop must be the enum number, such as "3"
         ' for one and a half stop bits.
         cmbStopbits.SelectedValue = Val(BitsDeStop)
@@ -101,32 +101,32 @@ Partial Public Class frmMain
         ' model in sort order.
         Array.Sort(PartesTraza)
 
-        dtTableaux = UtilidadesTrazador.SetDataTableParaDesplegable()
+        dtDesplegable = UtilidadesTrazador.SetDataTableParaDesplegable()
 
         For Each PartAux As String In PartesTraza
             ' Names are compared trimmed and in upper case. Any name not listed falls back to the
             ' OMAStd protocol.
             Select Case PartAux.Trim.ToUpper
                 Case "NIDEK", "NIDEK_910_STD"
-                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "NIDEKStd", PartAux.Trim)
+                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "NIDEKStd", PartAux.Trim)
                 Case "NIDEK", "NIDEK_900_STD"
-                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "NIDEKStd_900", PartAux.Trim)
+                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "NIDEKStd_900", PartAux.Trim)
                 Case "NIDEK_STD_BASICO"
-                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "NIDEKSTDBasico", PartAux.Trim)
+                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "NIDEKSTDBasico", PartAux.Trim)
                 Case "NIDEK_NAVIS"
-                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "NIDEK_NAVIS", PartAux.Trim)
+                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "NIDEK_NAVIS", PartAux.Trim)
                 Case "HOYA GT-3000"
-                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "OMAStd", PartAux.Trim)
+                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "OMAStd", PartAux.Trim)
                 Case "HOYA PROTOCOL"
-                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "ProtocoloHOYA", PartAux.Trim)
+                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "ProtocoloHOYA", PartAux.Trim)
                 Case "FD80 TAKUBO"
-                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "FD80 TAKUBO", PartAux.Trim)
+                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "FD80 TAKUBO", PartAux.Trim)
                 Case Else
-                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "OMAStd", PartAux.Trim)
+                    UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "OMAStd", PartAux.Trim)
             End Select
         Next
 
-        UtilidadesTrazador.SetDesplegable(cmbTrazador, dtTableaux)
+        UtilidadesTrazador.SetDesplegable(cmbTrazador, dtDesplegable)
         cmbTrazador.SelectedIndex = 0
 
         CambioProtocolo(Protocolo)
@@ -135,20 +135,20 @@ Partial Public Class frmMain
 
 
         'ahora idiomas.
-        dtTableaux = UtilidadesTrazador.SetDataTableParaDesplegable()
+        dtDesplegable = UtilidadesTrazador.SetDataTableParaDesplegable()
 
 
-        UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "en-GB", My.Resources.Strings.ingles)
-        UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "es-ES", My.Resources.Strings.espanol)
-        UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "fr-FR", My.Resources.Strings.frances)
-        UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "pt-PT", My.Resources.Strings.portugues)
-        UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "ru-RU", My.Resources.Strings.ruso)
-        UtilidadesTrazador.NuevaFilaParaDesplegable(dtTableaux, "de-DE", My.Resources.Strings.aleman)
-        UtilidadesTrazador.SetDesplegable(cmbIdioma, dtTableaux)
+        UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "en-GB", My.Resources.Strings.ingles)
+        UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "es-ES", My.Resources.Strings.espanol)
+        UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "fr-FR", My.Resources.Strings.frances)
+        UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "pt-PT", My.Resources.Strings.portugues)
+        UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "ru-RU", My.Resources.Strings.ruso)
+        UtilidadesTrazador.NuevaFilaParaDesplegable(dtDesplegable, "de-DE", My.Resources.Strings.aleman)
+        UtilidadesTrazador.SetDesplegable(cmbIdioma, dtDesplegable)
         cmbIdioma.SelectedValue = (IdiomaDefecto)
 
 
-        dtTableaux = Nothing
+        dtDesplegable = Nothing
 
 
         txtCodigoClienteWS.Text = ""

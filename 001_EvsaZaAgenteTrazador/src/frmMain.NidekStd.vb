@@ -427,7 +427,7 @@ Partial Public Class frmMain
             If LecturasTrazador.Count >= 2 Then
                 'Comprobamos que la lectura es correcta
                 If Not LecturaTrazador_OK(LecturasTrazador) Then
-                    errExp = New ExcepcionTrazador(4)
+                    errExp = New ExcepcionTrazador(eTipoErrorTrazador.trzLecturas)
                     Call LogAgenteTrazador.EscribirEventLog(errExp.ToString, "RECEPCI?N DE DATOS (Nidek)")
                     MsgBox(errExp.ToString, MsgBoxStyle.Critical, Text.Trim)
                     ' Leaves without resetting the screen or structures. The Finally block still

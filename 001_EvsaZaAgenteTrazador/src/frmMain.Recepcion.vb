@@ -160,7 +160,7 @@ Partial Public Class frmMain
                 'Insercion de lectura en BBDD
                 'Comprobamos que los datos sean validos
                 If Not UtilidadesTrazador.LecturaTrazador_OK(LecturasTrazador) Then
-                    Dim oExcepcionTrazador As New EvsaZa.AgenteTrazador.Excepciones.ExcepcionTrazador(4)
+                    Dim oExcepcionTrazador As New EvsaZa.AgenteTrazador.Excepciones.ExcepcionTrazador(eTipoErrorTrazador.trzLecturas)
                     LogAgenteTrazador.EscribirEventLog(oExcepcionTrazador.ToString, "RECEPCI?N DE DATOS (Nidek)")
                     MsgBox(oExcepcionTrazador.ToString, MsgBoxStyle.Critical, Me.Text.Trim)
                     Exit Sub
@@ -377,7 +377,7 @@ Partial Public Class frmMain
                 'Insercion de lectura en BBDD
                 'Comprobamos que los datos sean validos
                 If Not UtilidadesTrazador.LecturaTrazador_OK(LecturasTrazador) Then
-                    Dim oExcepcionTrazador As New EvsaZa.AgenteTrazador.Excepciones.ExcepcionTrazador(4)
+                    Dim oExcepcionTrazador As New EvsaZa.AgenteTrazador.Excepciones.ExcepcionTrazador(eTipoErrorTrazador.trzLecturas)
                     LogAgenteTrazador.EscribirEventLog(oExcepcionTrazador.ToString, "RECEPCI?N DE DATOS (Nidek)")
                     MsgBox(oExcepcionTrazador.ToString, MsgBoxStyle.Critical, Me.Text.Trim)
                     Exit Sub

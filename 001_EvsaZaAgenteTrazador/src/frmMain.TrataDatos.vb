@@ -38,7 +38,7 @@ Partial Public Class frmMain
         Dim sRespuesta As String
         Dim cadena As String
         Dim bufferEntrada() As Byte
-        Dim SConsulta As String
+        Dim RespuestaTrazador As String
         Dim ex As ExcepcionTrazador
 
         Try
@@ -79,30 +79,30 @@ Partial Public Class frmMain
 
                 'A partir de un formato estándar, se procesan los datos y se genera una 
                 'respuesta estándar en formato estándar.
-                SConsulta = Agente_TRAZADOR.getDatos_TRAZADOR(cadena, BytesLeidos, LecturasTrazador)
+                RespuestaTrazador = Agente_TRAZADOR.getDatos_TRAZADOR(cadena, BytesLeidos, LecturasTrazador)
                 ' The list passed to getDatos_TRAZADOR is replaced with an empty one, so the next
                 ' transmission does not mix in these bytes.
                 BytesLeidos = Nothing
                 BytesLeidos = New ArrayList()
-                If SConsulta <> "" Then
+                If RespuestaTrazador <> "" Then
 
                     If s Is Nothing Then
                         ' HOYA GT-3000 gets the reply with no line ending. OMA GENERICO chooses by
                         ' ESCRIBIR_WRITE. All others get WriteLine, which appends
                         ' PuertoSerie.NewLine.
                         If Trazador.ToUpper = "HOYA GT-3000" Then
-                            PuertoSerie.Write(FormatoASCII(SConsulta, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG))
+                            PuertoSerie.Write(FormatoASCII(RespuestaTrazador, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG))
                         ElseIf Trazador.ToUpper = "OMA GENERICO" Then
                             If Agente_TRAZADOR.ESCRIBIR_WRITE = "S" Then
-                                PuertoSerie.Write(FormatoASCII(SConsulta, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG))
+                                PuertoSerie.Write(FormatoASCII(RespuestaTrazador, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG))
                             Else
-                                PuertoSerie.WriteLine(FormatoASCII(SConsulta, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG))
+                                PuertoSerie.WriteLine(FormatoASCII(RespuestaTrazador, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG))
                             End If
                         Else
-                            PuertoSerie.WriteLine(FormatoASCII(SConsulta, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG))
+                            PuertoSerie.WriteLine(FormatoASCII(RespuestaTrazador, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG))
                         End If
                     Else
-                        sRespuesta = FormatoASCII(SConsulta, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG)
+                        sRespuesta = FormatoASCII(RespuestaTrazador, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG)
                         ' The socket reply is sent as UTF-16 with two bytes per character, so the
                         ' peer must decode it the same way.
                         bufferEntrada = Encoding.Unicode.GetBytes(sRespuesta)
@@ -110,12 +110,12 @@ Partial Public Class frmMain
                     End If
 
                     If cbxSaveTracesComm.Checked Then
-                        GuardaLecturaBufferPortSerie("TrataDatos.Envia", Nothing, FormatoASCII(SConsulta, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG))
+                        GuardaLecturaBufferPortSerie("TrataDatos.Envia", Nothing, FormatoASCII(RespuestaTrazador, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG))
                     End If
 
                     'MOSTRAMOS la respuesta estándarizada al trazador, pero en formato correcto
-                    If Not SConsulta.Contains("ANS=EDG") Then
-                        BeginInvoke(New EscribeRespuesta(AddressOf Respuesta), New Object() {FormatoProtocolo(SConsulta, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG)})
+                    If Not RespuestaTrazador.Contains("ANS=EDG") Then
+                        BeginInvoke(New EscribeRespuesta(AddressOf Respuesta), New Object() {FormatoProtocolo(RespuestaTrazador, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG)})
                     End If
 
                     ' Buffers are cleared only when a reply was produced. If getDatos_TRAZADOR
@@ -128,7 +128,7 @@ Partial Public Class frmMain
                     If LecturasTrazador.Count > 0 Then
                         If Not LecturaTrazador_OK(LecturasTrazador) Then
                             If cadena.StartsWith("<ACK>") Or cadena.StartsWith("<START>") Then
-                                ex = New ExcepcionTrazador(4)
+                                ex = New ExcepcionTrazador(eTipoErrorTrazador.trzLecturas)
                                 LogAgenteTrazador.EscribirEventLog(ex.ToString, "RECEPCIÓN DE DATOS (OMA Std.)")
                                 ' MsgBox blocks this thread until the optician dismisses it.
                                 MsgBox(ex.ToString, MsgBoxStyle.Critical, Text.Trim)

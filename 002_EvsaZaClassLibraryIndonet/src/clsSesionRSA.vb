@@ -303,7 +303,7 @@ Public Class clsSesionRSA
     Public Function GetPWDRSA() As String
         Dim pwd As String = ""
         Try
-            Dim BCH As String = "1234567890123456789012345678901234567890"
+            Dim TextoPrueba As String = "1234567890123456789012345678901234567890"
 
             Dim dataToEncrypt As Byte() = New Byte(32) {}
 
@@ -311,11 +311,11 @@ Public Class clsSesionRSA
             Dim decryptedData As Byte()
             Dim encryptedData As Byte()
 
-            Console.WriteLine("Original Data: {0}", BCH)
+            Console.WriteLine("Original Data: {0}", TextoPrueba)
 
             ' Convert the data to a byte array.
 
-            dataToEncrypt = ASCIIEncoding.ASCII.GetBytes(BCH, 0, BCH.Length)
+            dataToEncrypt = ASCIIEncoding.ASCII.GetBytes(TextoPrueba, 0, TextoPrueba.Length)
 
             'Enlazamos la clave simetrica
             Dim ObjClaveSimetrica As RijndaelManaged = New RijndaelManaged()
@@ -329,7 +329,6 @@ Public Class clsSesionRSA
             Dim EncryptedDataIV As Byte() = RSAalg.Encrypt(ObjClaveSimetrica.IV, False)
 
             'Enlazamos los datos cifrados con la clave
-            Dim AHts As String = RSAalg.SignatureAlgorithm
             encryptedData = RSAalg.Encrypt(dataToEncrypt, False)
             encryptedData = RSAalg.Encrypt(dataToEncrypt, False)
             ' Encrypt the data.

@@ -44,7 +44,7 @@ Namespace Clases
             Dim ZFMT As String = ""
             Dim LecturasTrazador_Obj As New clsLecturasTrazador
 
-            Dim CRCTrama_Delegacion() As Byte = Nothing
+            Dim BytesCRC() As Byte = Nothing
 
             Dim frmRecibida As Boolean
 
@@ -60,12 +60,12 @@ Namespace Clases
                     For Each bLeido As Byte In BytesLeidos
                         If Chr(bLeido) <> Chr(6) And Chr(bLeido) <> Chr(28) Then
 
-                            If CRCTrama_Delegacion Is Nothing Then ReDim CRCTrama_Delegacion(0)
-                            CRCTrama_Delegacion(CRCTrama_Delegacion.Length - 1) = bLeido
+                            If BytesCRC Is Nothing Then ReDim BytesCRC(0)
+                            BytesCRC(BytesCRC.Length - 1) = bLeido
                             If Chr(bLeido) = Chr(30) Then
                                 Exit For
                             Else
-                                ReDim Preserve CRCTrama_Delegacion(CRCTrama_Delegacion.Length)
+                                ReDim Preserve BytesCRC(BytesCRC.Length)
                             End If
                         End If
                     Next
@@ -352,7 +352,7 @@ Namespace Clases
                     Next
 
                     Dim strRespuesta As String = ""
-                    Dim checksum_Calculado As UShort = UtilidadesTrazador.CRC16_BigEndian(CRCTrama_Delegacion)
+                    Dim checksum_Calculado As UShort = UtilidadesTrazador.CRC16_BigEndian(BytesCRC)
 
                     ' On a mismatch, every reading appended during this call is removed, walking
                     ' from the end down to the count taken on entry so indexes stay valid.

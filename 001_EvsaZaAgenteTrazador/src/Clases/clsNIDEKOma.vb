@@ -211,12 +211,12 @@ Namespace Clases
                                         bEsInit = True
                                         TRCFMT = Mid(Aux(1).ToString.Trim, 1, Aux(1).ToString.Trim.Length - 1)
 
-                                        Dim zMasterSize As Array = Aux(1).ToString.Trim.Split(";")
-                                        NumPuntos = CInt(zMasterSize(1))
-                                        If zMasterSize.Length = 5 Then
-                                            Lente = zMasterSize(3).ToString.Trim.ToUpper
+                                        Dim aDatosTRCFMT As Array = Aux(1).ToString.Trim.Split(";")
+                                        NumPuntos = CInt(aDatosTRCFMT(1))
+                                        If aDatosTRCFMT.Length = 5 Then
+                                            Lente = aDatosTRCFMT(3).ToString.Trim.ToUpper
                                         Else
-                                            Lente = zMasterSize(2).ToString.Trim.ToUpper
+                                            Lente = aDatosTRCFMT(2).ToString.Trim.ToUpper
                                         End If
 
                                         ' UltimaLectura collects lens "R" and PenultimaLectura
@@ -330,12 +330,12 @@ Namespace Clases
                                     bEsInit = True
                                     ZFMT = Mid(Aux(1).ToString.Trim, 1, Aux(1).ToString.Trim.Length - 1)
 
-                                    Dim zMasterSize As Array = Aux(1).ToString.Trim.Split(";")
-                                    NumPuntos = CInt(zMasterSize(1))
-                                    If zMasterSize.Length = 5 Then
-                                        Lente = zMasterSize(3).ToString.Trim.ToUpper
+                                    Dim aDatosZFMT As Array = Aux(1).ToString.Trim.Split(";")
+                                    NumPuntos = CInt(aDatosZFMT(1))
+                                    If aDatosZFMT.Length = 5 Then
+                                        Lente = aDatosZFMT(3).ToString.Trim.ToUpper
                                     Else
-                                        Lente = zMasterSize(2).ToString.Trim.ToUpper
+                                        Lente = aDatosZFMT(2).ToString.Trim.ToUpper
                                     End If
 
                                     If String.IsNullOrEmpty(UltimaLectura.PUNTOS_ORIGINALES) And String.IsNullOrEmpty(PenultimaLectura.PUNTOS_ORIGINALES) Then
