@@ -42,7 +42,7 @@ Public Class ServeiRest
                 Catch ex As Exception
 
                     Errores = "ERROR"
-                    Errores = Errores.ToString & "Error en lectura nº: " & Contador.ToString
+                    Errores = Errores & "Error en lectura nº: " & Contador.ToString
                 Finally
 
                     ' Runs whether or not the insert succeeded.

@@ -92,7 +92,6 @@ Public Class ServicioAgenteTrazador
 
     Public Function ObtenerUltimaLectura() As System.Collections.Generic.List(Of ClassLibraryIndonet.EntidadesIndonet.clsLecturasTrazador) Implements IServicioAgenteTrazador.ObtenerUltimaLectura
         Dim listLecturas As New Generic.List(Of clsLecturasTrazador)
-        Dim oLectura As New clsLecturasTrazador
         Try
             'Creamos un objeto base de datos
             Dim oBDD = UtilidadesTrazador.IniciarBaseDeDatos()

@@ -139,7 +139,6 @@ Partial Public Class frmMain
             'VOY A PASAR LAS CARACTERISTICAS DEL FORMIULARO HACIA EL OBJETO (SI LO HUBIESE)
             If Agente_TRAZADOR.MODELO = "OMA GENERICO" Then
 
-                Dim objOMA_Generic As New clsOMA_Generic
                 With Agente_TRAZADOR
                     .ENVIAR_CRC = IIf(cbxCRC.Checked, "S", "N")
                     .FINAL_CAMPO = cmbTerminacion.SelectedItem
@@ -283,7 +282,7 @@ Partial Public Class frmMain
             Mensaje = UtilidadesTrazador.AvisoParametrosPorDefecto(NuevoTrz)
 
             'EXISTE UN AVISO QUE APLICAR ASÍ QUE PREGUNTAMOS AL USUARIO Y DEPENDIENDO DE LA RESPUESTA CARGAMOS LOS VALORES POR DEFECTO DEL TRAZADOR
-            CargaValoresPorDefecto = MsgBox(Mensaje, CType(MsgBoxStyle.Information + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, MsgBoxStyle), Me.Text.Trim)
+            CargaValoresPorDefecto = MsgBox(Mensaje, MsgBoxStyle.Information Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, Me.Text.Trim)
 
             ' MsgBox returns MsgBoxResult, and MsgBoxResult.Yes and DialogResult.Yes share the
             ' value 6. DefaultButton2 makes No the default answer.

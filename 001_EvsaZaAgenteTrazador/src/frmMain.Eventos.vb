@@ -133,7 +133,6 @@ Partial Public Class frmMain
         Dim mensajeVuelta As String
         Dim WS As WSCalibracion.Indonet
         Dim Lecturas As Generic.List(Of EvsaZa.ClassLibraryIndonet.EntidadesIndonet.clsLecturasTrazador)
-        Dim URL As String
         Dim numOrdenCalibracion As Long
         Dim conectada As Boolean = False
 
@@ -152,9 +151,8 @@ Partial Public Class frmMain
             End If
 
             '--WebService envio calibración
-            URL = Configuration.ConfigurationManager.AppSettings("URLWebService")
             WS = New WSCalibracion.Indonet
-            WS.Url = URL
+            WS.Url = Configuration.ConfigurationManager.AppSettings("URLWebService")
 
             respuesta = WS.InsertarOrdenCalibracion(CLng(UsuarioWS), PasswordWS, ClienteWS, TelefonoWS, Lecturas.Item(0).PUNTOS_CALCULADOS, Lecturas.Item(1).PUNTOS_CALCULADOS)
 

@@ -134,8 +134,7 @@ Partial Public Class frmMain
         Dim WS As New WSCalibracion.Indonet
         ' The service URL comes from the URLWebService key in the application configuration. Any
         ' failure of the call caused by a bad or missing URL ends in the "060" fallback below.
-        Dim externalws As String = ConfigurationManager.AppSettings("URLWebService")
-        WS.Url = externalws
+        WS.Url = ConfigurationManager.AppSettings("URLWebService")
         Dim ws_return As String = ""
         Try
             ' Timeout is in milliseconds: Load, and so the UI thread, can wait up to 5 s for the

@@ -343,7 +343,6 @@ Partial Public Class frmMain
             '  -- que NO vamos a recibr m?s datos
 
             If bTimeOutSTD Then
-                Dim varSend As String = "A"
                 ' On timeout, the buffered bytes are processed whatever their ending.
                 Call LecturaBytes_NIDEK_Nuevo(byteTemporal)
                 Call TrataDatosNidekSTDBasico()

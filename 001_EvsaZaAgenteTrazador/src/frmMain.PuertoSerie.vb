@@ -37,7 +37,6 @@ Partial Public Class frmMain
             Thread.Sleep(100)
 
             ReinicioEstructurasParaLectura()
-            Dim sTemporal As String = ""
             ' ReadExisting consumes whatever is pending, so this loop keeps discarding until one
             ' read comes back empty, preventing stale data from being taken as a trace.
             While PuertoSerie.ReadExisting() <> ""

@@ -200,7 +200,7 @@ Partial Public Class frmMain
                             WdifLeidos = "Se ha detectado una diferencia de m?s de " & CDbl(Dif_Radio) / 100 & vbCr & "mm entre algun punto de la lectura." & vbCr
 
                             WdifLeidos = WdifLeidos & "?Desea guardar la lectura?"
-                            WResp = MsgBox(WdifLeidos, CType(MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, MsgBoxStyle), "Atenci?n")
+                            WResp = MsgBox(WdifLeidos, MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Atenci?n")
                             ' Answering No stops the loop, so the other lens is not checked and
                             ' the perimeter check is skipped.
                             If WResp = MsgBoxResult.No Then Exit For
@@ -213,7 +213,7 @@ Partial Public Class frmMain
                             WdifLeidos = "Se ha detectado una diferencia de m?s de " & CDbl(Dif_Radio) / 100 & vbCr & "mm entre algun punto de la lectura." & vbCr
 
                             WdifLeidos = WdifLeidos & "?Desea guardar la lectura?"
-                            WResp = MsgBox(WdifLeidos, CType(MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, MsgBoxStyle), "Atenci?n")
+                            WResp = MsgBox(WdifLeidos, MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Atenci?n")
                             If WResp = MsgBoxResult.No Then Exit For
                         End If
                     End If
@@ -398,7 +398,7 @@ Partial Public Class frmMain
                             WdifLeidos = "Se ha detectado una diferencia de m?s de " & CDbl(Dif_Radio) / 100 & vbCr & "mm entre algun punto de la lectura." & vbCr
 
                             WdifLeidos = WdifLeidos & "?Desea guardar la lectura?"
-                            WResp = MsgBox(WdifLeidos, CType(MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, MsgBoxStyle), "Atenci?n")
+                            WResp = MsgBox(WdifLeidos, MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Atenci?n")
                             If WResp = MsgBoxResult.No Then Exit For
                         End If
                     End If
@@ -409,7 +409,7 @@ Partial Public Class frmMain
                             WdifLeidos = "Se ha detectado una diferencia de m?s de " & CDbl(Dif_Radio) / 100 & vbCr & "mm entre algun punto de la lectura." & vbCr
 
                             WdifLeidos = WdifLeidos & "?Desea guardar la lectura?"
-                            WResp = MsgBox(WdifLeidos, CType(MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, MsgBoxStyle), "Atenci?n")
+                            WResp = MsgBox(WdifLeidos, MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Atenci?n")
                             If WResp = MsgBoxResult.No Then Exit For
                         End If
                     End If

@@ -52,7 +52,7 @@ Partial Public Class frmMain
             'buffer del puerto serie o bien para ser escrito en un socket y a su
             'vez para ser tratada para su guardado en BBDD.
 
-            cadena = FormatoProtocolo(DatosTrazador, "OMAStd", CStr(Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG))
+            cadena = FormatoProtocolo(DatosTrazador, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG)
 
             ' Nothing is done until both the start and stop tags are present. DatosTrazador is
             ' cleared only after a reply, so partial data keeps building up until the reading is
@@ -165,7 +165,7 @@ Partial Public Class frmMain
                                 'Guardamos el resultado de las bytes leídas
                                 Dim BufferPuertoSerie As String = ""
                                 Dim str As String = cadena
-                                LimpiaCaracteresComm(str, "OMAStd", CStr(Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG)) 'OMA Std
+                                LimpiaCaracteresComm(str, "OMAStd", Agente_TRAZADOR.PROTOCOLO.FINAL_DATOS_TAG) 'OMA Std
 
                                 CreaFicheroTextoConUltimaCadena(FicheroDestino, str, Agente_TRAZADOR.final_campo, BufferPuertoSerie)
 

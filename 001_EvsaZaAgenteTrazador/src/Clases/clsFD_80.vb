@@ -64,7 +64,6 @@ Namespace Clases
             ' The serial link is 9600 baud, 8 data bits, no parity, one stop bit.
             Me.COMUNICACION = New RS232(9600, Parity.None, 8, StopBits.One)
 
-            Dim sTrazador As String = ""
 
             ' The protocol version is set here on its own; VERSION_OMA is not read by this class.
             Me.PROTOCOLO.VERSION = "3.03"
@@ -109,7 +108,6 @@ Namespace Clases
             Dim IL_OJO As UtilidadesTrazador.OjoPatron
             Dim DR_OJO As UtilidadesTrazador.OjoPatron
 
-            Dim bBloqueCrc3d As Boolean = True
             Dim sSerialNumber As String = ""
 
             Try

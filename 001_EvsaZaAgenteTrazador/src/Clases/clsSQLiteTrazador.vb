@@ -40,10 +40,9 @@ Namespace Clases
 #Region "Constructores"
 
         Public Sub New()
-            Dim TomNombreBD As String
             ' && Comprobar si entorno es producción, y entonces no añadimos nada en el nombre
             Dim Entorno As String
-            Entorno = CType(ConfigurationManager.AppSettings("EntornoAppConfig"), String)
+            Entorno = ConfigurationManager.AppSettings("EntornoAppConfig")
             ' A missing EntornoAppConfig setting leaves Entorno as Nothing, and Trim then throws,
             ' so the object cannot be built without it.
             Entorno = Entorno.Trim().ToUpper
@@ -55,8 +54,7 @@ Namespace Clases
                 bdNombreFichero = ConfigurationManager.AppSettings("EntornoAppConfig") + "_"
             End If
 
-            TomNombreBD = ConfigurationManager.AppSettings("NombreBD")
-            bdNombreFichero = bdNombreFichero + TomNombreBD
+            bdNombreFichero = bdNombreFichero + ConfigurationManager.AppSettings("NombreBD")
 
         End Sub
 
@@ -131,27 +129,27 @@ Namespace Clases
             Dim DIASBORRAR As String
             Dim USUARIOWS As String, PASSWORDWS As String, CLIENTEWS As String, TELEFONOWS As String
 
-            IDIOMA = CType(ConfigurationManager.AppSettings("IdiomaDefecto"), String)
-            PUERTO = CType(ConfigurationManager.AppSettings("NombrePuerto"), String)
+            IDIOMA = ConfigurationManager.AppSettings("IdiomaDefecto")
+            PUERTO = ConfigurationManager.AppSettings("NombrePuerto")
 
             'Filtro para eliminar la descripcion del aparato (si existiera)
-            Dim TextoConfig As String = CType(ConfigurationManager.AppSettings("Trazador"), String)
+            Dim TextoConfig As String = ConfigurationManager.AppSettings("Trazador")
             ' Only the text before the first ';' is stored, so "X;description" stores "X", and a
             ' value without ';' is kept whole.
             TRAZADOR = TextoConfig.Split(";")(0)
 
-            DESCRIPCION = CType(ConfigurationManager.AppSettings("Descripcion"), String)
-            VELOCIDAD = CType(ConfigurationManager.AppSettings("Velocidad"), String)
-            PARIDAD = CType(ConfigurationManager.AppSettings("Paridad"), String)
-            DATABITS = CType(ConfigurationManager.AppSettings("DataBits"), String)
-            STOPBITS = CType(ConfigurationManager.AppSettings("StopBits"), String)
-            PROTOCOLO = CType(ConfigurationManager.AppSettings("Protocolo"), String)
-            DIASBORRAR = CType(ConfigurationManager.AppSettings("DiasBorrar"), String)
+            DESCRIPCION = ConfigurationManager.AppSettings("Descripcion")
+            VELOCIDAD = ConfigurationManager.AppSettings("Velocidad")
+            PARIDAD = ConfigurationManager.AppSettings("Paridad")
+            DATABITS = ConfigurationManager.AppSettings("DataBits")
+            STOPBITS = ConfigurationManager.AppSettings("StopBits")
+            PROTOCOLO = ConfigurationManager.AppSettings("Protocolo")
+            DIASBORRAR = ConfigurationManager.AppSettings("DiasBorrar")
             'Añadidos 19-1-2012
-            USUARIOWS = CType(ConfigurationManager.AppSettings("UsuarioWS"), String)
-            PASSWORDWS = CType(ConfigurationManager.AppSettings("PasswordWS"), String)
-            CLIENTEWS = CType(ConfigurationManager.AppSettings("ClienteWS"), String)
-            TELEFONOWS = CType(ConfigurationManager.AppSettings("TelefonoWS"), String)
+            USUARIOWS = ConfigurationManager.AppSettings("UsuarioWS")
+            PASSWORDWS = ConfigurationManager.AppSettings("PasswordWS")
+            CLIENTEWS = ConfigurationManager.AppSettings("ClienteWS")
+            TELEFONOWS = ConfigurationManager.AppSettings("TelefonoWS")
 
             Try
 

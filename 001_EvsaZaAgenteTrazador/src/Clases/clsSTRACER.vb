@@ -62,7 +62,6 @@ Namespace Clases
             PROTOCOLO = New OMA_Standard
             COMUNICACION = New RS232(9600, IO.Ports.Parity.None, 8, IO.Ports.StopBits.One)
 
-            Dim CodComandoPREAM As String = ""
 
             ' Ajuste de la version del Protocolo al Trazador actual.
             PROTOCOLO.VERSION = "3.03"

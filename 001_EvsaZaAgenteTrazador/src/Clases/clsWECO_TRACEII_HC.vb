@@ -57,7 +57,6 @@ Namespace Clases
         Dim SerialNumber As String = ""
 
         Public Sub New()
-            Dim Mascara_Constructor As String = ""
             ' Sent back as OMAV in replies without a JOB.
             Me.PROTOCOLO.VERSION = "3.03"
         End Sub
