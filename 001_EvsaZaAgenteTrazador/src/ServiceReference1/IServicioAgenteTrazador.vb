@@ -15,7 +15,7 @@ Namespace ServiceReference1
 
         ''' <summary>
         ''' These tempuri.org actions match the service's default namespace, because
-        ''' IServicioAgenteTrazador in Servicios.vb sets none. Setting one there would break these
+        ''' IServicioAgenteTrazador in IServicioAgenteTrazador.vb sets none. Setting one there would break these
         ''' actions.
         ''' </summary>
         <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IServicioAgenteTrazador/Conexion", ReplyAction:="http://tempuri.org/IServicioAgenteTrazador/ConexionResponse")> _
