@@ -133,9 +133,7 @@ Public Class PuertoSerieTests
         Assert.DoesNotContain("ANS=INI", respuesta)
         Assert.Equal(New String() {"R:R:2500;2400", "R:A:100;110"}, Lentes(lecturas))
 
-        Dim cuerpo = "REQ=TRC<CR><LF>JOB=T0103<CR><LF><RS>"
-        Dim crc = UtilidadesTrazador.CRC16_BigEndian(UtilidadesTrazador.FormatoASCII(cuerpo, "OMAStd", "<RS>").ToCharArray())
-        respuesta = New clsTESS().getDatos_TRAZADOR("<START>" & cuerpo & "CRC=" & crc & "<CR><LF><STOP>", New ArrayList, New ArrayList)
+        respuesta = New clsTESS().getDatos_TRAZADOR(Trama(vbCrLf, "REQ=TRC", "JOB=T0103").Texto, New ArrayList, New ArrayList)
         Assert.Equal("<ACK><START>ANS=TRC<CR><LF>JOB=T0103<CR><LF>STATUS=0<CR><LF><RS><CR><LF><STOP>", respuesta)
     End Sub
 
