@@ -116,6 +116,18 @@ Public Class PuertoSerieTests
     End Sub
 
     <Fact>
+    Public Sub Trama_HOYA_ElPuenteYElCrcCierranLaSerieDelUltimoLadoTrazado()
+        ' Radii of both sides, then the heights of the right side only.
+        Dim lineas = New String() {"REQ=TRC", "TRCFMT=1;2;E;R;F", "R=2500;2400", "TRCFMT=1;2;E;L;F", "R=2600;2500", "ZFMT=1;2;E;R;F", "Z=100;110"}
+        For Each fin In New String() {"DBL=18.00", "FCRV=4.00"}
+            Dim t = Trama(vbCr, lineas.Concat({fin}).ToArray())
+            Dim lecturas As New ArrayList
+            Assert.StartsWith("<ACK>", New clsHOYA().getDatos_TRAZADOR(t.Texto, t.Bytes, lecturas))
+            Assert.Equal(New String() {"R:R:2500;2400", "L:R:2600;2500", "R:A:100;110"}, Lentes(lecturas))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Trama_QueFallaTrasAnadirLecturas_NoLasDejaEnLaLista()
         Dim previa As New clsLecturasTrazador With {.LENTE = "R"}
         Dim lecturas As New ArrayList From {previa}

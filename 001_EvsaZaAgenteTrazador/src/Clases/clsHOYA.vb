@@ -330,7 +330,7 @@ Namespace Clases
                                                 LecturaOjoZ.PUNTOS_ORIGINALES = Mid(LecturaOjoZ.PUNTOS_ORIGINALES, 1, LecturaOjoZ.PUNTOS_ORIGINALES.Length - 1)
                                                 ' Almacenamiento del Barrido o Movimiento Machon
                                                 LecturasTrazador.Add(LecturaOjoZ)
-                                                Utilidades.UtilidadesTrazador.DuplicacionRegistro(LecturaOjo)
+                                                Utilidades.UtilidadesTrazador.DuplicacionRegistro(LecturaOjoZ)
                                             End If
                                             ' Caso de Radio Inicio
                                             LecturaOjo.NUMERO_PUNTOS = _NumPuntos
@@ -345,7 +345,7 @@ Namespace Clases
                                                 LecturaOjo.PUNTOS_ORIGINALES = Mid(LecturaOjo.PUNTOS_ORIGINALES, 1, LecturaOjo.PUNTOS_ORIGINALES.Length - 1)
                                                 ' Almacenamiento del Barrido o Movimiento Machon
                                                 LecturasTrazador.Add(LecturaOjo)
-                                                Utilidades.UtilidadesTrazador.DuplicacionRegistro(LecturaOjoZ)
+                                                Utilidades.UtilidadesTrazador.DuplicacionRegistro(LecturaOjo)
                                             End If
                                             LecturaOjoZ.NUMERO_PUNTOS = _NumPuntos
                                             LecturaOjoZ.LONGITUD = _NumPuntos
@@ -482,8 +482,8 @@ Namespace Clases
                                 End Select
                             End If
 
-                        ' DBL becomes PUENTE on every reading. It also closes LecturaOjoZ's
-                        ' series, so LecturaOjoZ must already hold points or the cut throws.
+                        ' DBL becomes PUENTE on every reading. It also closes the series of
+                        ' the side in valor, which must already hold points or the cut throws.
                         Case "DBL"
 
                             If PROTOCOLO.DATOS.Contains(p.Split("=")(0).ToString.Trim.ToUpper) = False Then
@@ -493,20 +493,24 @@ Namespace Clases
                                 ' Almacenamiento de la leida en los metadatos
                                 bDatosPuente = p.Split("=")(1).ToString.Trim
                                 ' Almacenamiento del Barrido o Movimiento Machon
-                                LecturaOjoZ.PUNTOS_ORIGINALES = Mid(LecturaOjoZ.PUNTOS_ORIGINALES, 1, LecturaOjoZ.PUNTOS_ORIGINALES.Length - 1)
-                                LecturasTrazador.Add(LecturaOjoZ)
+                                If valor = "R" Then
+                                    LecturaOjo.PUNTOS_ORIGINALES = Mid(LecturaOjo.PUNTOS_ORIGINALES, 1, LecturaOjo.PUNTOS_ORIGINALES.Length - 1)
+                                    LecturasTrazador.Add(LecturaOjo)
+                                Else
+                                    LecturaOjoZ.PUNTOS_ORIGINALES = Mid(LecturaOjoZ.PUNTOS_ORIGINALES, 1, LecturaOjoZ.PUNTOS_ORIGINALES.Length - 1)
+                                    LecturasTrazador.Add(LecturaOjoZ)
+                                End If
                             End If
 
                         Case PROTOCOLO.FINAL_DATOS_TAG & PROTOCOLO.CHECKSUM_ETIQUETA, PROTOCOLO.CHECKSUM_ETIQUETA
                             ' Proceso de leido y cálculo
                             CRC_Leido = p.Split("=")(1)
-                            ' This closes the series still open when no DBL was seen. If
-                            ' LecturaOjoZ never got a TIPO_PUNTOS, the open series is the one in
-                            ' LecturaOjo.
+                            ' This closes the series still open when no DBL was seen: the one
+                            ' of the side in valor.
                             If LecturasTrazador.Count > 0 Then
                                 If String.IsNullOrEmpty(bDatosPuente) Then
                                     ' Quitar el punto y coma del final de la serie de puntos - TRAZADOR
-                                    If String.IsNullOrEmpty(LecturaOjoZ.TIPO_PUNTOS) Then
+                                    If valor = "R" Then
                                         LecturaOjo.PUNTOS_ORIGINALES = Mid(LecturaOjo.PUNTOS_ORIGINALES, 1, LecturaOjo.PUNTOS_ORIGINALES.Length - 1)
                                         LecturasTrazador.Add(LecturaOjo)
                                     Else
