@@ -149,7 +149,7 @@ Public Class clsVersionesElrelix
 
             vSigVersion = ""
 
-            VersionNueva = "" & VersionNueva
+            VersionNueva = Path.GetFileName("" & VersionNueva)
 
             If VersionNueva.ToUpper.IndexOf("WISE-") < 0 Then
                 vSigVersion = VersionNueva
