@@ -63,9 +63,8 @@ Namespace Clases
 #Region "Propiedades"
         Public ReadOnly Property BDAbierta() As Boolean
             Get
-                ' _oConexion is Nothing until CrearBD, Conectar or ConectarParaVerifica has run,
-                ' so reading this earlier throws.
-                Return _oConexion.State = ConnectionState.Open
+                ' _oConexion is Nothing until CrearBD, Conectar or ConectarParaVerifica has run.
+                Return _oConexion IsNot Nothing AndAlso _oConexion.State = ConnectionState.Open
             End Get
         End Property
 
