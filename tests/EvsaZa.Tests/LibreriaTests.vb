@@ -33,6 +33,12 @@ Public Class LibreriaTests
         esp.ESP_BORDE = "x"
         Assert.Equal("no está bien formado", esp("ESP_BORDE"))
 
+        ' The flat-base thickness is asked for by its own name.
+        Dim cli As New clsZZDETITCLI_NET9()
+        cli.Configuracion_INIT()
+        cli.ESP_B_PLANO_CTE = "1.0"
+        Assert.Equal("espesor inferior al recomendado", cli("ESP_B_PLANO_CTE"))
+
         ' A decimal comma where the culture's separator is the point.
         Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")

@@ -33,13 +33,8 @@ Namespace Estructuras
         Private _ISOTIPO As String
         Private _ACEPTA_RECOGIDA As String
 
-        ''' <summary>
-        ''' The key ESP_R_PLANO_CTE selects the check of ESP_B_PLANO_CTE against ESP_B_PLANO_CYLAREL
-        ''' in GetValidationError. A lookup by the name ESP_B_PLANO_CTE is not in this list and
-        ''' returns Nothing.
-        ''' </summary>
         Private ReadOnly ValidatedProperties() As String = _
-           {"ESP_R_METAL_CTE", "ESP_R_NYLON_CTE", "ESP_R_PLANO_CTE"}
+           {"ESP_R_METAL_CTE", "ESP_R_NYLON_CTE", "ESP_B_PLANO_CTE"}
 
         Public Property MANDT() As String
             Get
@@ -274,7 +269,7 @@ Namespace Estructuras
                     error_ = Me.ValidateESPESOR(ESP_R_METAL_CTE, ESP_R_METAL_CYLAREL)
                 Case "ESP_R_NYLON_CTE"
                     error_ = Me.ValidateESPESOR(ESP_R_NYLON_CTE, ESP_R_NYLON_CYLAREL)
-                Case "ESP_R_PLANO_CTE"
+                Case "ESP_B_PLANO_CTE"
                     error_ = Me.ValidateESPESOR(ESP_B_PLANO_CTE, ESP_B_PLANO_CYLAREL)
             End Select
 
