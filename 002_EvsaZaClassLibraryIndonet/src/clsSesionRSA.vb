@@ -196,11 +196,11 @@ Public Class clsSesionRSA
             Return mPublicKey
         End Get
         Set(ByVal Value As String)
-            ' An empty value is ignored. Anything else must be RSA XML, unlike the blob text that
-            ' the IniciarSesionCompleta methods store here.
+            ' An empty value is ignored. Anything else is RSA XML, as IniciarSesion stores here,
+            ' or the blob text that the IniciarSesionCompleta methods store.
             If Value = "" Then Exit Property
             mPublicKey = Value
-            RSAalg.FromXmlString(Value)
+            If Value.StartsWith("<") Then RSAalg.FromXmlString(Value) Else RSAalg.ImportCspBlob(GetBinTXTData(Value))
         End Set
     End Property
 

@@ -76,6 +76,12 @@ Public Class LibreriaTests
         Dim otra As New clsSesionRSA()
         Assert.True(otra.IniciarSesion(sesion.GetPkey()))
         Assert.Equal("trazador 42", otra.DesCifrarToSTR(cifrado))
+
+        ' The public key of a complete session, given to another, ciphers for the first.
+        Dim completa As New clsSesionRSA()
+        Assert.True(completa.IniciarSesionCompleta())
+        otra.PublicKey = completa.PublicKey
+        Assert.Equal("trazador 42", completa.DesCifrar(otra.Cifrar("trazador 42")))
     End Sub
 
     <Fact>
