@@ -1,6 +1,6 @@
 ''' <summary>
-''' Reads and writes one string value under HKEY_LOCAL_MACHINE. Every failure is swallowed, so
-''' callers cannot tell that a write failed.
+''' Reads and writes one string value under HKEY_LOCAL_MACHINE. A value that cannot be written
+''' throws to the caller; the other failures are swallowed.
 ''' </summary>
 Public Class clsRegistry
 
@@ -62,7 +62,7 @@ Public Class clsRegistry
             End Using
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 End Class

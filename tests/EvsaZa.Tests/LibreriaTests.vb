@@ -89,6 +89,7 @@ Public Class LibreriaTests
         Dim reg As New clsRegistry()
         reg.setkeypath("Software\EvsaZaPruebas\" & Guid.NewGuid().ToString("N"))
         reg.setnombrekey("valor")
+        Assert.ThrowsAny(Of Exception)(Sub() reg.anyadeValor("abc123"))
         reg.anyadeKey()
         reg.anyadeValor("abc123")
         Assert.Equal("abc123", reg.getValor())
