@@ -190,7 +190,7 @@ Partial Public Class frmMain
                         ' This fills in boxing only from radius ("R") points. With several
                         ' readings for one lens, the last one wins.
                         For Each Lectura As clsLecturasTrazador In LecturasTrazador
-                            If Val(Lectura.ALTURA_BOX) = 0 Or Val(Lectura.ANCHURA_BOX) = 0 Then
+                            If Val(Lectura.ALTURA_BOX) = 0 Or Val(Lectura.ANCHURA_BOX) = 0 Or Val(Lectura.CIRCUNFERENCIA) = 0 Then
                                 If Lectura.TIPO_PUNTOS = "R" Then
                                     Dim AlturaBox As Double = 0
                                     Dim AnchuraBox As Double = 0
@@ -214,7 +214,7 @@ Partial Public Class frmMain
                         ' zero.
                         For Each Lectura As clsLecturasTrazador In LecturasTrazador
                             If Lectura.LENTE = "R" Then
-                                If Val(Lectura.ALTURA_BOX) = 0 Or Val(Lectura.ANCHURA_BOX) = 0 Then
+                                If Val(Lectura.ALTURA_BOX) = 0 Or Val(Lectura.ANCHURA_BOX) = 0 Or Val(Lectura.CIRCUNFERENCIA) = 0 Then
                                     If Val(Lectura.ALTURA_BOX) = 0 Then
                                         Lectura.ALTURA_BOX = FormatPunto(Val(Altura), "##.##")
                                     End If
@@ -228,7 +228,7 @@ Partial Public Class frmMain
                                     End If
                                 End If
                             Else
-                                If Val(Lectura.ALTURA_BOX) = 0 Or Val(Lectura.ANCHURA_BOX) = 0 Then
+                                If Val(Lectura.ALTURA_BOX) = 0 Or Val(Lectura.ANCHURA_BOX) = 0 Or Val(Lectura.CIRCUNFERENCIA) = 0 Then
                                     If Val(Lectura.ALTURA_BOX) = 0 Then
                                         Lectura.ALTURA_BOX = FormatPunto(Val(alturaL), "##.##")
                                     End If

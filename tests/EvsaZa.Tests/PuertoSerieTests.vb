@@ -54,6 +54,14 @@ Public Class PuertoSerieTests
         Assert.Equal(2, lecturas.Count)
         Assert.Equal(New Object() {"L", 400L, "50.00", "40.00", "TOPCON FR-50"}, lecturas(0))
         Assert.True(Agente.Formulario.lvwRegistros.Items.Count >= filas + 3, "lectura, respuesta y cierre en la lista")
+
+        ' With no CIRC line the perimeter comes from the radii.
+        desde = Agente.NumDialogos()
+        Assert.Equal(0, Trazador("topcon_fr50_sin_circ.txt").Codigo)
+        Assert.Contains("T0004", Agente.EsperaDialogo(desde, "LECTURA GUARDADA"))
+        lecturas = AgenteFixture.Consulta("SELECT PERIMETRO FROM LECTURAS WHERE JOB = 'T0004'")
+        Assert.Equal(2, lecturas.Count)
+        Assert.All(lecturas, Sub(l) Assert.InRange(Val(l(0)), 141.0, 142.5))
     End Sub
 
     <Fact>

@@ -56,10 +56,12 @@ def binario_r(valores):
     return [b"R=" + datos]
 
 
-def registro(job, formato, lineas_r, derecho, izquierdo, crc_mal=False):
+def registro(job, formato, lineas_r, derecho, izquierdo, crc_mal=False, circ=True):
     c = "%.2f" % perimetro()
     lineas = [b"REQ=TRC", b'JOB="%s"' % job.encode(), b"DBL=18.00", b"HBOX=50.00;50.00",
               b"VBOX=40.00;40.00", ("CIRC=%s;%s" % (c, c)).encode(), b"FCRV=4.00;4.00"]
+    if not circ:
+        lineas.remove(("CIRC=%s;%s" % (c, c)).encode())
     lineas += [b"TRCFMT=%d;%d;E;R;F" % (formato, PUNTOS)] + lineas_r(derecho)
     lineas += [b"TRCFMT=%d;%d;E;L;F" % (formato, PUNTOS)] + lineas_r(izquierdo)
     cuerpo = b"".join(l + CRLF for l in lineas) + RS
@@ -74,6 +76,7 @@ if __name__ == "__main__":
         "topcon_fr50.txt": registro("T0001", 1, ascii_r, r, r),
         "topcon_fr50_salto.txt": registro("T0002", 1, ascii_r, salto, r),
         "topcon_fr50_crc_malo.txt": registro("T0003", 1, ascii_r, r, r, crc_mal=True),
+        "topcon_fr50_sin_circ.txt": registro("T0004", 1, ascii_r, r, r, circ=False),
         "briot.bin": registro("B0001", 3, binario_r, r, r),
     }
     for nombre, datos in ficheros.items():
